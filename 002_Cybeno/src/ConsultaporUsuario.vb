@@ -676,7 +676,7 @@ Public Class ConsultaporUsuario
     End Sub
 
     Private Sub ResumenGeneralToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ResumenGeneralToolStripMenuItem.Click
-        nuevoXXX.Show()
+        CambiaDatos.Show()
     End Sub
 
     Public Function llenar_usuarios()

@@ -136,7 +136,7 @@ Public Class inicial
             condbf.Close()
 
             'Guardar Cliente y Ciclo
-            If Not System.IO.File.Exists(Application.StartupPath & "\CARGAS.dbf") Then
+            If Not System.IO.File.Exists(Application.StartupPath & "\cargas.dbf") Then
 
                 Try
                     condbf.ConnectionString = "DefaultDir=" & ruta & ";Driver={Microsoft dBASE Driver (*.dbf)};SourceType=DBF;SourceDB=" & ruta
@@ -184,12 +184,12 @@ Public Class inicial
                 If MsgBox("La información ya existe, desea volver a cargarla", MsgBoxStyle.OkCancel, "ADVERTENCIA") = MsgBoxResult.Ok Then
 
                     System.IO.File.Delete(ruta & "\" & su)
-                    My.Computer.FileSystem.RenameFile(ruta & "\" & "BASE.DBF", su)
+                    My.Computer.FileSystem.RenameFile(ruta & "\" & "base.dbf", su)
                 End If
 
             Else
                 If System.IO.File.Exists(ruta & "\" & su) Then System.IO.File.Delete(ruta & "\" & su)
-                My.Computer.FileSystem.RenameFile(ruta & "\" & "BASE.DBF", su)
+                My.Computer.FileSystem.RenameFile(ruta & "\" & "base.dbf", su)
             End If
 
             'Cargar Combo Ciclo
@@ -237,7 +237,7 @@ Public Class inicial
 
     Private Sub inicial_FormClosed(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosedEventArgs) Handles Me.FormClosed
 
-        If Not System.IO.File.Exists(Application.StartupPath & "\CENTROCO.DBF") Then
+        If Not System.IO.File.Exists(Application.StartupPath & "\centroco.dbf") Then
             ruta = Application.StartupPath.ToString
             condbf.ConnectionString = "DefaultDir=" & ruta & ";Driver={Microsoft dBASE Driver (*.dbf)};SourceType=DBF;SourceDB=" & ruta
             condbf.Open()
@@ -247,7 +247,7 @@ Public Class inicial
             comdbf.Execute()
             condbf.Close()
         End If
-        If Not System.IO.File.Exists(Application.StartupPath & "\TRADUCCI.DBF") Then
+        If Not System.IO.File.Exists(Application.StartupPath & "\traducci.dbf") Then
             ruta = Application.StartupPath.ToString
             condbf.ConnectionString = "DefaultDir=" & ruta & ";Driver={Microsoft dBASE Driver (*.dbf)};SourceType=DBF;SourceDB=" & ruta
             condbf.Open()
@@ -257,7 +257,7 @@ Public Class inicial
             comdbf.Execute()
             condbf.Close()
         End If
-        If Not System.IO.File.Exists(Application.StartupPath & "\CARGAS.DBF") Then
+        If Not System.IO.File.Exists(Application.StartupPath & "\cargas.dbf") Then
 
             condbf.ConnectionString = "DefaultDir=" & ruta & ";Driver={Microsoft dBASE Driver (*.dbf)};SourceType=DBF;SourceDB=" & ruta
             condbf.Open()
@@ -315,7 +315,7 @@ Public Class inicial
                 End If
             End If
 
-            If System.IO.File.Exists(Application.StartupPath & "\TRADUCCI.DBF") Then
+            If System.IO.File.Exists(Application.StartupPath & "\traducci.dbf") Then
 
                 condbf.ConnectionString = "DefaultDir=" & ruta & ";Driver={Microsoft dBASE Driver (*.dbf)};SourceType=DBF;SourceDB=" & ruta
                 condbf.Open()
@@ -328,7 +328,7 @@ Public Class inicial
 
                 If lectorv.EOF Then
                     condbf.Close()
-                    System.IO.File.Delete(Application.StartupPath & "\TRADUCCI.DBF")
+                    System.IO.File.Delete(Application.StartupPath & "\traducci.dbf")
                 Else
                     condbf.Close()
                 End If
@@ -338,7 +338,7 @@ Public Class inicial
             Close()
         End Try
 
-        If System.IO.File.Exists(Application.StartupPath & "\CARGAS.dbf") Then
+        If System.IO.File.Exists(Application.StartupPath & "\cargas.dbf") Then
 
             condbf.ConnectionString = "DefaultDir=" & ruta & ";Driver={Microsoft dBASE Driver (*.dbf)};SourceType=DBF;SourceDB=" & ruta
             condbf.Open()
@@ -388,14 +388,14 @@ Public Class inicial
     Private Sub CentrosDeCostoToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles CentrosDeCostoToolStripMenuItem.Click
 
 
-        If Not System.IO.File.Exists(Application.StartupPath & "\CARGAS.dbf") Then
+        If Not System.IO.File.Exists(Application.StartupPath & "\cargas.dbf") Then
 
             MessageBox.Show("Debe Cargar Archivo", "Aviso", MessageBoxButtons.OK, MessageBoxIcon.Information)
             Exit Sub
 
         Else
             Cursor.Current = Cursors.WaitCursor
-            NuevoMantenedor.Show()
+            mantenedorCentrodeCosto.Show()
 
         End If
 
@@ -511,7 +511,7 @@ Public Class inicial
     End Sub
 
     Private Sub SalirToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles SalirToolStripMenuItem.Click
-        If Not System.IO.File.Exists(Application.StartupPath & "\CENTROCO.DBF") Then
+        If Not System.IO.File.Exists(Application.StartupPath & "\centroco.dbf") Then
             ruta = Application.StartupPath.ToString
             condbf.ConnectionString = "DefaultDir=" & ruta & ";Driver={Microsoft dBASE Driver (*.dbf)};SourceType=DBF;SourceDB=" & ruta
             condbf.Open()
@@ -521,7 +521,7 @@ Public Class inicial
             comdbf.Execute()
             condbf.Close()
         End If
-        If Not System.IO.File.Exists(Application.StartupPath & "\TRADUCCI.DBF") Then
+        If Not System.IO.File.Exists(Application.StartupPath & "\traducci.dbf") Then
             ruta = Application.StartupPath.ToString
             condbf.ConnectionString = "DefaultDir=" & ruta & ";Driver={Microsoft dBASE Driver (*.dbf)};SourceType=DBF;SourceDB=" & ruta
             condbf.Open()
@@ -532,7 +532,7 @@ Public Class inicial
             condbf.Close()
         End If
 
-        If Not System.IO.File.Exists(Application.StartupPath & "\CARGAS.DBF") Then
+        If Not System.IO.File.Exists(Application.StartupPath & "\cargas.dbf") Then
 
             condbf.ConnectionString = "DefaultDir=" & ruta & ";Driver={Microsoft dBASE Driver (*.dbf)};SourceType=DBF;SourceDB=" & ruta
             condbf.Open()
@@ -559,7 +559,7 @@ Public Class inicial
     End Sub
 
     Private Sub Button3_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button3.Click
-        If Not System.IO.File.Exists(Application.StartupPath.ToString & "\CARGAS.dbf") Then
+        If Not System.IO.File.Exists(Application.StartupPath.ToString & "\cargas.dbf") Then
             MessageBox.Show("Debe Procesar Archivo", "Error", MessageBoxButtons.OK, MessageBoxIcon.Error)
             Exit Sub
         End If

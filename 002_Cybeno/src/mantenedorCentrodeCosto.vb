@@ -60,7 +60,7 @@ Public Class mantenedorCentrodeCosto
         da = New OleDbDataAdapter
 
         ' File.Exists ignores case on Windows, so this matches the centroco table created below.
-        If Not File.Exists(Application.StartupPath & "\CENTROCO.DBF") Then
+        If Not File.Exists(Application.StartupPath & "\centroco.dbf") Then
             ruta = Application.StartupPath.ToString
             condbf.ConnectionString = "DefaultDir=" & ruta & ";Driver={Microsoft dBASE Driver (*.dbf)};SourceType=DBF;SourceDB=" & ruta
             condbf.Open()
@@ -636,8 +636,8 @@ Public Class mantenedorCentrodeCosto
             Dim ruta As Object
 
             ruta = Application.StartupPath.ToString
-            If File.Exists(ruta & "\BASE.dbf") Then
-                System.IO.File.Delete(ruta & "\BASE.dbf")
+            If File.Exists(ruta & "\base.dbf") Then
+                System.IO.File.Delete(ruta & "\base.dbf")
                 If Not File.Exists(Application.StartupPath & "\base.dbf") Then
                     condbf.ConnectionString = "DefaultDir=" & ruta & ";Driver={Microsoft dBASE Driver (*.dbf)};SourceType=DBF;SourceDB=" & ruta
                     condbf.Open()
