@@ -210,7 +210,7 @@ Public Class mantenedorCentrodeCosto
         condbf.Open()
         ' AllowUserToAddRows is False, so every counted row is a stored record with a numero. No
         ' blank new-row line is sent to the update.
-        For j = 0 To grid.Rows.GetRowCount(DataGridViewElementStates.None) - 1
+        For j = 0 To grid.Rows.Count - 1
             ruta = Application.StartupPath.ToString
             ' Column 1 of grid is the CENTRO DE COSTO column only because the select fills numero,
             ' nombre, usuario in that order. Reordering that select makes this update write the
@@ -315,7 +315,7 @@ Public Class mantenedorCentrodeCosto
 
         End If
         condbf.Open()
-        For j = 0 To grid2.Rows.GetRowCount(DataGridViewElementStates.None) - 1
+        For j = 0 To grid2.Rows.Count - 1
             ruta = Application.StartupPath.ToString
             ' In grid2 the select order is numero, usuario, nombre, so column 1 here is USUARIO.
             ' This index and the select at the top of the form must change together.

@@ -2,16 +2,16 @@ Public Module modulo
 
     ''' <summary>
     ''' An entry of a ComboBox: Value is what the code uses (a folio table, a phone number, a
-    ''' centroco field) and Text is what the list shows.
+    ''' centroco field), as text since the code joins it into SQL, and Text is what the list shows.
     ''' </summary>
     Public Class item
-        Public Value As Object
+        Public Value As String
         Public Text As String
 
         Public Sub New()
         End Sub
 
-        Public Sub New(ByVal value As Object, ByVal text As String)
+        Public Sub New(ByVal value As String, ByVal text As String)
             Me.Value = value
             Me.Text = text
         End Sub

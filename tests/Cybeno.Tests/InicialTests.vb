@@ -1,27 +1,102 @@
 Public Class InicialTests
     Implements IDisposable
 
+    Private ReadOnly d As New Dialogos
+
     Public Sub New()
         Limpiar()
     End Sub
 
     Public Sub Dispose() Implements IDisposable.Dispose
+        d.Dispose()
         Limpiar()
     End Sub
 
+    Private Function Texto(ByVal dueño As Form, ByVal nombre As String) As String
+        Return CType(Parte(dueño, nombre), Control).Text
+    End Function
+
     <Fact>
     Public Sub CargarArchivoLlenaListasYRegistraLaCarga()
-        Using d As New Dialogos
-            Dim ini As Form = Cargar(d, Linea(123, 130512, 911111111, "01.- Cargo Fijo", "Plan fijo", 10000), Linea(123, 130512, 922222222, "02.- Trafico", "Llamadas", 360))
-            Assert.Equal("EMPRESA DEMO S.A.", CType(Parte(ini, "Label2"), Label).Text)
-            Assert.Equal("76.111.111-1", CType(Parte(ini, "Label5"), Label).Text)
-            Assert.True(File.Exists(Path.Combine(Carpeta, "123.dbf")))
-            Assert.False(File.Exists(Path.Combine(Carpeta, "base.dbf")))
-            Assert.Equal(2, Consultar("select * from 123").Rows.Count)
-            Dim fechas As ComboBox = Parte(ini, "ComboBox1")
-            Assert.Equal("18/05/12", fechas.Items(0).ToString)
-            Assert.Equal("123.dbf", CType(fechas.Items(0), Cybeno.modulo.item).Value)
-            Assert.Equal({"4455"}, CType(Parte(ini, "ComboBox2"), ComboBox).Items.Cast(Of Object).Select(Function(x) x.ToString))
-        End Using
+        Dim ini As Form = Cargar(d, Linea(123, 130512, 911111111, "01.- Cargo Fijo", "Plan fijo", 10000), Linea(123, 130512, 922222222, "02.- Trafico", "Llamadas", 360))
+        Assert.Equal("EMPRESA DEMO S.A.", Texto(ini, "Label2"))
+        Assert.Equal("76.111.111-1", Texto(ini, "Label5"))
+        Assert.False(File.Exists(Path.Combine(Carpeta, "base.dbf")))
+        Assert.Equal(2, Consultar("select * from 123").Rows.Count)
+        Assert.Equal({"18/05/12"}, CType(Parte(ini, "ComboBox1"), ComboBox).Items.Cast(Of Object).Select(Function(x) x.ToString))
+        Assert.Equal("123.dbf", CType(Parte(ini, "ComboBox1"), ComboBox).Items(0).Value)
+        Assert.Equal({"4455"}, CType(Parte(ini, "ComboBox2"), ComboBox).Items.Cast(Of Object).Select(Function(x) x.ToString))
+    End Sub
+
+    <Fact>
+    Public Sub CargarOtraVezElMismoFolioPreguntaAntes()
+        Cargar(d, Linea(123, 130512, 911111111, "01.- Cargo Fijo", "Plan fijo", 10000))
+        d.Respuestas.Enqueue(DialogResult.Cancel)
+        Cargar(d, Linea(123, 130512, 911111111, "01.- Cargo Fijo", "Plan fijo", 99999))
+        Assert.Contains("La información ya existe, desea volver a cargarla", d.Textos)
+        Assert.Equal(10000.0, Consultar("select valor from 123").Rows(0)(0))
+        d.Respuestas.Enqueue(DialogResult.OK)
+        File.Delete(Path.Combine(Carpeta, "base.dbf"))
+        Cargar(d, Linea(123, 130512, 911111111, "01.- Cargo Fijo", "Plan fijo", 99999))
+        Assert.Equal(99999.0, Consultar("select valor from 123").Rows(0)(0))
+    End Sub
+
+    <Fact>
+    Public Sub RecalcularRepartePorMinutosDelPlan()
+        Dim ini As Form = Forma("inicial")
+        ini.Show()
+        CType(Parte(ini, "CheckBox1"), CheckBox).Checked = True
+        CType(Parte(ini, "TextBox1"), TextBox).Text = "10"
+        Cargar(d, Linea(123, 130512, 911111111, "01.- Plan", "Llamadas", 100, 0, "912222222;MOVIL;01/05/12;10:15:00;N;60"),
+               Linea(123, 130512, 911111111, "01.- Plan", "Cargo fijo", 1000))
+        ' Tarifa 1100 / 600 s; the calls cost 60 s of it and the fixed charge the other 540 s.
+        Assert.Equal({110.0, 990.0}, Consultar("select valor from 123 order by concepto desc").Rows.Cast(Of DataRow).Select(Function(r) Math.Round(CDbl(r(0)), 2)))
+    End Sub
+
+    <Fact>
+    Public Sub InicioBorraBaseYLlenaListasDesdeCargas()
+        Cargar(d, Linea(123, 130512, 911111111, "01.- Cargo Fijo", "Plan fijo", 10000))
+        Cargar(d, Linea(124, 200612, 911111111, "01.- Cargo Fijo", "Plan fijo", 10000))
+        Forma("inicial").Dispose()
+        File.WriteAllText(Path.Combine(Carpeta, "base.dbf"), "")
+        Dim ini As Form = Forma("inicial")
+        ini.Show()
+        Assert.False(File.Exists(Path.Combine(Carpeta, "base.dbf")))
+        Assert.Equal({"18/05/12", "25/06/12"}, CType(Parte(ini, "ComboBox1"), ComboBox).Items.Cast(Of Object).Select(Function(x) x.ToString))
+        Assert.Equal("", Texto(ini, "Label2"))
+        Elegir(ini, "ComboBox2", "4455")
+        Assert.Equal("EMPRESA DEMO S.A.", Texto(ini, "Label2"))
+        Assert.Equal("76.111.111-1", Texto(ini, "Label5"))
+    End Sub
+
+    <Fact>
+    Public Sub SalirCreaLasTablasQueFaltan()
+        Dim ini As Form = Forma("inicial")
+        ini.Show()
+        Clic(ini, "SalirToolStripMenuItem")
+        Assert.True(ini.IsDisposed)
+        For Each tabla As String In {"centroco", "traducci", "cargas"}
+            Assert.True(File.Exists(Path.Combine(Carpeta, tabla & ".dbf")), tabla)
+        Next
+    End Sub
+
+    <Fact>
+    Public Sub DatosMailGuardaLaConfiguracionDelFolioElegido()
+        Dim ini As Form = Cargar(d, Linea(123, 130512, 911111111, "01.- Cargo Fijo", "Plan fijo", 10000))
+        Elegir(ini, "ComboBox1", "18/05/12")
+        Elegir(ini, "ComboBox2", "4455")
+        Clic(ini, "ConfiguracionToolStripMenuItem")
+        Dim dm As Form = Forma("DatosMail")
+        Dim valores() As String = {"127.0.0.1", "facturas@example.com", "usuario", "clave", "Resumen", "Adjunto su resumen", "/tmp"}
+        For i As Integer = 0 To 6
+            CType(Parte(dm, "TextBox" & (i + 1)), TextBox).Text = valores(i)
+        Next
+        CType(Parte(dm, "TextBox5"), TextBox).Text = " "
+        Clic(dm, "Button1")
+        Assert.Equal("Debe completar todos los campos", d.Textos.Last())
+        Assert.False(File.Exists(Path.Combine(Carpeta, "datosmai.dbf")))
+        CType(Parte(dm, "TextBox5"), TextBox).Text = "Resumen"
+        Clic(dm, "Button1")
+        Assert.Equal(valores.Concat({"123.dbf"}), Consultar("select mailserver, mailorigen, user, pass, asunto, mensaje, carpeta, folio from datosmai").Rows(0).ItemArray.Select(Function(v) v.ToString))
     End Sub
 End Class

@@ -61,3 +61,45 @@ Module Programa
         Return Cybeno.modulo.Consultar(sql)
     End Function
 End Module
+
+Module Datos
+    ''' <summary>
+    ''' A first session closed with Salir, which leaves the empty tables (TRADUCCI among them, given one
+    ''' field name); then
+    ''' two invoices of client 4455 (folio 123, cycle 130512; folio 124, cycle 130612) loaded
+    ''' through inicial, folio 123 and the client chosen there, and the maintainer opened once so
+    ''' that compara.exe lists the phones in centroco, which then get a centre and a user.
+    ''' </summary>
+    Public Function Preparar(ByVal d As Dialogos) As Form
+        Forma("inicial").Show()
+        Clic(Forma("inicial"), "SalirToolStripMenuItem")
+        ' Start deletes an empty TRADUCCI; one field name keeps it, and with it Form6's choices.
+        Cybeno.modulo.Consultar("insert into traducci values (?, ?)", "campo1", "Sucursal")
+        Dim ini As Form = Cargar(d,
+            Linea(123, 130512, 911111111, "01.- Cargo Fijo", "Plan fijo", 10000, -1000),
+            Linea(123, 130512, 911111111, "02.- Trafico", "Llamadas", 360, 0, "912222222;MOVIL;01/05/12;10:15:00;N;120"),
+            Linea(123, 130512, 911111111, "09.- Otros Servicios", "Arriendo", 5000),
+            Linea(123, 130512, 922222222, "01.- Cargo Fijo", "Plan fijo", 8000))
+        Cargar(d, Linea(124, 130612, 911111111, "01.- Cargo Fijo", "Plan fijo", 12000),
+            Linea(124, 130612, 933333333, "01.- Cargo Fijo", "Plan fijo", 8000))
+        Elegir(ini, "ComboBox1", "18/05/12")
+        Elegir(ini, "ComboBox2", "4455")
+        Clic(ini, "CentrosDeCostoToolStripMenuItem")
+        Forma("mantenedorCentrodeCosto").Close()
+        For Each asignacion As Object() In {New Object() {"Ventas", "Ana", 911111111}, New Object() {"Finanzas", "Luis", 922222222}, New Object() {"Ventas", "Eva", 933333333}}
+            Cybeno.modulo.Consultar("update centroco set nombre = ?, usuario = ? where numero = ?", asignacion)
+        Next
+        Return ini
+    End Function
+
+    Public Sub Elegir(ByVal dueño As Form, ByVal combo As String, ByVal texto As String)
+        Dim c As ComboBox = Parte(dueño, combo)
+        c.SelectedIndex = c.Items.Cast(Of Object).Select(Function(x) x.ToString).ToList().IndexOf(texto)
+    End Sub
+
+    ''' <summary>The cells of a grid as text, row by row, the cells of a row joined by '|'.</summary>
+    Public Function Celdas(ByVal dueño As Form, Optional ByVal grilla As String = "DataGridView1") As String()
+        Dim g As DataGridView = Parte(dueño, grilla)
+        Return g.Rows.Cast(Of DataGridViewRow).Select(Function(r) String.Join("|", r.Cells.Cast(Of DataGridViewCell).Select(Function(c) Convert.ToString(c.FormattedValue)))).ToArray()
+    End Function
+End Module

@@ -1,0 +1,76 @@
+Public Class ReportesTests
+    Implements IDisposable
+
+    Private ReadOnly d As New Dialogos
+
+    Public Sub New()
+        Limpiar()
+    End Sub
+
+    Public Sub Dispose() Implements IDisposable.Dispose
+        d.Dispose()
+        Limpiar()
+    End Sub
+
+    <Fact>
+    Public Sub ConsumoGeneralMuestraClienteYSumaPorGrupo()
+        Dim ini As Form = Preparar(d)
+        Clic(ini, "Button2")
+        Dim cg As Form = Forma("ConsumoGeneral")
+        Assert.Equal("EMPRESA DEMO S.A.", CType(Parte(cg, "Label2"), Label).Text)
+        Assert.Equal("76.111.111-1", CType(Parte(cg, "Label5"), Label).Text)
+        Assert.Equal("123", CType(Parte(cg, "Label8"), Label).Text)
+        Assert.Equal({"01.- Cargo Fijo|18,000|-1,000|3,230|20,230", "02.- Trafico|360|0|68|428", "09.- Otros Servicios|5,000|0|0|5,000"}, Celdas(cg))
+    End Sub
+
+    <Fact>
+    Public Sub FacturacionTopYAperturaPorConceptosDesdeConsumoGeneral()
+        Dim ini As Form = Preparar(d)
+        Clic(ini, "Button2")
+        Dim cg As Form = Forma("ConsumoGeneral")
+        Clic(cg, "Button1")
+        Dim top As Form = Forma("FacturacionTop")
+        Assert.Equal(3, Celdas(top).Length)
+        Assert.StartsWith("911111111|Ana|Ventas|15360|-1190|", Celdas(top)(0))
+        Clic(top, "VerTodosToolStripMenuItem")
+        Assert.Equal("|TOTAL||23360|-1190|3488.4|25658.4", Celdas(top).Last())
+        Clic(cg, "Button2")
+        Dim f7 As Form = Forma("Form7")
+        Assert.Contains("02.- Trafico|02. Item|Llamadas|360|0|68.4|428.4", Celdas(f7))
+        Dim g As DataGridView = Parte(f7, "DataGridView1")
+        Dim fila As Integer = Celdas(f7).ToList().FindIndex(Function(c) c.StartsWith("01.- Cargo Fijo"))
+        g.GetType().GetMethod("OnCellContentDoubleClick", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).Invoke(g, {New DataGridViewCellEventArgs(2, fila)})
+        Assert.Equal({"911111111|0|10000|-1000", "922222222|0|8000|0"}, Celdas(Forma("detalleconceptos")))
+    End Sub
+
+    <Fact>
+    Public Sub ConsultaPorUsuarioDetalleYResumenGeneral()
+        Dim ini As Form = Preparar(d)
+        Clic(ini, "Button3")
+        Dim cu As Form = Forma("ConsultaporUsuario")
+        Elegir(cu, "ComboBox1", "Ana")
+        Assert.Equal("911111111", CType(Parte(cu, "Label_celular"), Label).Text)
+        Assert.Contains("02.- Trafico|02. Item|Llamadas|02:00|428|0|428", Celdas(cu))
+        Clic(cu, "Button1")
+        Assert.Equal({"01/05/12|10:15:00|912222222|MOVIL|120|360|0"}, Celdas(Forma("DetalleLlamadas")))
+        Clic(cu, "ResumenGeneralToolStripMenuItem")
+        Dim cd As Form = Forma("CambiaDatos")
+        Elegir(cd, "ComboBox2", "Centro Costo")
+        Clic(cd, "Button1")
+        Assert.Equal({"Ana|Ventas|15,360|-1,000|1,778|16,138", "Luis|Finanzas|8,000|0|1,520|9,520"}, Celdas(Forma("XXX")))
+    End Sub
+
+    <Fact>
+    Public Sub ConsultasEspecificasYComparativo()
+        Dim ini As Form = Preparar(d)
+        Clic(ini, "Button4")
+        Dim f6 As Form = Forma("Form6")
+        Elegir(f6, "ComboBox2", "Centro Costo")
+        Elegir(f6, "ComboBox1", "Ventas")
+        Assert.Equal("|TOTAL||||15,360|-1,000|1,778|16,138", Celdas(f6).Last())
+        Clic(ini, "Button5")
+        Dim comp As Form = Forma("Comparativo")
+        Elegir(comp, "ComboBox1", "Grupo")
+        Assert.Contains("01.- Cargo Fijo", String.Join(";", Celdas(comp)))
+    End Sub
+End Class
