@@ -366,11 +366,11 @@ Public Class Form7
         e.Graphics.DrawString("Página " & pag.ToString, fuente, Brushes.Black, 350, 1020)
 
         ' count falls by one for each group header drawn on this page, so 34 + count is the number
-        ' of data rows that fitted. With 4 headers, another page is requested when 30 or more rows
-        ' remained at the page start.
+        ' of data rows that fitted, and that many are taken off conteofilas. With 4 headers,
+        ' another page is requested when 30 or more rows remained at the page start.
         If conteofilas >= (34 + count) Then
             e.HasMorePages = True
-            conteofilas = conteofilas - 34
+            conteofilas = conteofilas - (34 + count)
         Else
             e.HasMorePages = False
             ' Resetting reglon and conteofilas lets a later preview or print start again from the

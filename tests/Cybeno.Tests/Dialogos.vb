@@ -1,8 +1,9 @@
 Imports System.Reflection
 
 ''' <summary>
-''' Answers, on this thread, the message boxes (with Respuestas, else OK) and file dialogs (with
-''' the paths in Archivos) that the program opens, and keeps the message texts.
+''' Answers, on this thread, what the program opens: message boxes (with Respuestas, else OK,
+''' keeping their texts), file dialogs (with the paths in Archivos), print and page setup dialogs
+''' (with OK) and print previews (closed once drawn, keeping their number of pages).
 ''' </summary>
 Public Class Dialogos
     Implements IDisposable
@@ -10,6 +11,7 @@ Public Class Dialogos
     Public ReadOnly Textos As New List(Of String)
     Public ReadOnly Respuestas As New Queue(Of DialogResult)
     Public ReadOnly Archivos As New Queue(Of String)
+    Public ReadOnly Paginas As New List(Of Integer)
     Private ReadOnly reloj As New Timer With {.Interval = 100}
     Private Const Privado As BindingFlags = BindingFlags.Instance Or BindingFlags.NonPublic
 
@@ -26,6 +28,14 @@ Public Class Dialogos
                 f.DialogResult = If(Respuestas.Count > 0, Respuestas.Dequeue(), DialogResult.OK)
                 Return
             End If
+            If TypeOf f Is PrintPreviewDialog Then
+                Dim vista As PrintPreviewControl = GetType(PrintPreviewDialog).GetField("print_preview", Privado).GetValue(f)
+                Dim hojas As Array = GetType(PrintPreviewControl).GetField("page_infos", Privado).GetValue(vista)
+                If hojas Is Nothing Then Return
+                Paginas.Add(hojas.Length)
+                f.Close()
+                Return
+            End If
             If f.GetType().Name = "DialogForm" Then
                 Dim dialogo As Object = f.GetType().GetField("owner", Privado).GetValue(f)
                 If TypeOf dialogo Is FileDialog Then
@@ -34,6 +44,8 @@ Public Class Dialogos
                     CType(GetType(FileDialog).GetField("openSaveButton", Privado).GetValue(dialogo), Button).PerformClick()
                     Return
                 End If
+                f.DialogResult = DialogResult.OK
+                Return
             End If
         Next
     End Sub

@@ -71,25 +71,43 @@ Module Datos
     ''' that compara.exe lists the phones in centroco, which then get a centre and a user.
     ''' </summary>
     Public Function Preparar(ByVal d As Dialogos) As Form
-        Forma("inicial").Show()
-        Clic(Forma("inicial"), "SalirToolStripMenuItem")
-        ' Start deletes an empty TRADUCCI; one field name keeps it, and with it Form6's choices.
-        Cybeno.modulo.Consultar("insert into traducci values (?, ?)", "campo1", "Sucursal")
-        Dim ini As Form = Cargar(d,
+        Dim ini As Form = Preparar(d,
             Linea(123, 130512, 911111111, "01.- Cargo Fijo", "Plan fijo", 10000, -1000),
             Linea(123, 130512, 911111111, "02.- Trafico", "Llamadas", 360, 0, "912222222;MOVIL;01/05/12;10:15:00;N;120"),
             Linea(123, 130512, 911111111, "09.- Otros Servicios", "Arriendo", 5000),
             Linea(123, 130512, 922222222, "01.- Cargo Fijo", "Plan fijo", 8000))
+        For Each asignacion As Object() In {New Object() {"Ventas", "Ana", 911111111}, New Object() {"Finanzas", "Luis", 922222222}, New Object() {"Ventas", "Eva", 933333333}}
+            Cybeno.modulo.Consultar("update centroco set nombre = ?, usuario = ? where numero = ?", asignacion)
+        Next
+        Return ini
+    End Function
+
+    ''' <summary>The same with the lines of folio 123 given; every phone gets centre Ventas.</summary>
+    Public Function Preparar(ByVal d As Dialogos, ByVal ParamArray lineas() As String) As Form
+        Forma("inicial").Show()
+        Clic(Forma("inicial"), "SalirToolStripMenuItem")
+        ' Start deletes an empty TRADUCCI; one field name keeps it, and with it Form6's choices.
+        Cybeno.modulo.Consultar("insert into traducci values (?, ?)", "campo1", "Sucursal")
+        Dim ini As Form = Cargar(d, lineas)
         Cargar(d, Linea(124, 130612, 911111111, "01.- Cargo Fijo", "Plan fijo", 12000),
             Linea(124, 130612, 933333333, "01.- Cargo Fijo", "Plan fijo", 8000))
         Elegir(ini, "ComboBox1", "18/05/12")
         Elegir(ini, "ComboBox2", "4455")
         Clic(ini, "CentrosDeCostoToolStripMenuItem")
         Forma("mantenedorCentrodeCosto").Close()
-        For Each asignacion As Object() In {New Object() {"Ventas", "Ana", 911111111}, New Object() {"Finanzas", "Luis", 922222222}, New Object() {"Ventas", "Eva", 933333333}}
-            Cybeno.modulo.Consultar("update centroco set nombre = ?, usuario = ? where numero = ?", asignacion)
-        Next
+        Cybeno.modulo.Consultar("update centroco set nombre = ?", "Ventas")
         Return ini
+    End Function
+
+    ''' <summary>Lines of folio 123: each phone has every concept, concepts spread over groups.</summary>
+    Public Function Lineas(ByVal telefonos As Integer, ByVal grupos As Integer, ByVal conceptos As Integer) As String()
+        Dim r As New List(Of String)
+        For t As Integer = 1 To telefonos
+            For c As Integer = 1 To conceptos
+                r.Add(Linea(123, 130512, 900000000 + t, Format(c Mod grupos + 1, "00") & ".- Grupo", "Concepto " & Format(c, "000"), 100 * c))
+            Next
+        Next
+        Return r.ToArray()
     End Function
 
     Public Sub Elegir(ByVal dueño As Form, ByVal combo As String, ByVal texto As String)
