@@ -31,4 +31,40 @@ Public Class MantenedorTests
         Assert.Equal("Datos Guardados", d.Textos.Last())
         Assert.Equal({"911111111|", "922222222|Ventas", "933333333|"}, Consultar("select numero, nombre from centroco order by numero").Rows.Cast(Of DataRow).Select(Function(r) r(0).ToString & "|" & r(1).ToString))
     End Sub
+
+    <Fact>
+    Public Sub BorrarUltimoCicloLoQuitaDeHistoria()
+        ' base keeps the last load when the user declines to load a folio again.
+        Dim ini As Form = Cargar(d, Linea(123, 130512, 911111111, "01.- Cargo Fijo", "Plan fijo", 10000))
+        Cargar(d, Linea(124, 130612, 911111111, "01.- Cargo Fijo", "Plan fijo", 10000))
+        d.Respuestas.Enqueue(DialogResult.Cancel)
+        Cargar(d, Linea(124, 130612, 911111111, "01.- Cargo Fijo", "Plan fijo", 10000))
+        Clic(ini, "CentrosDeCostoToolStripMenuItem")
+        Dim m As Form = Forma("mantenedorCentrodeCosto")
+        CType(Parte(m, "TabControl1"), TabControl).SelectedIndex = 3
+        d.Respuestas.Enqueue(DialogResult.OK)
+        Clic(m, "Button11")
+        Assert.Equal("Datos Eliminados", d.Textos.Last())
+        Assert.Equal({130512.0}, Consultar("select distinct ciclo from historia").Rows.Cast(Of DataRow).Select(Function(r) r(0)))
+        Assert.Equal({"18/05/12"}, CType(Parte(ini, "ComboBox1"), ComboBox).Items.Cast(Of Object).Select(Function(x) x.ToString))
+    End Sub
+
+    <Fact>
+    Public Sub CargaDesdeExcelReemplazaLasAsignaciones()
+        Dim ini As Form = Cargar(d, Linea(123, 130512, 911111111, "01.- Cargo Fijo", "Plan fijo", 10000), Linea(123, 130512, 922222222, "01.- Cargo Fijo", "Plan fijo", 10000))
+        Clic(ini, "CentrosDeCostoToolStripMenuItem")
+        Dim m As Form = Forma("mantenedorCentrodeCosto")
+        CType(Parte(m, "TabControl1"), TabControl).SelectedIndex = 2
+        Dim hoja As String = Path.Combine(Path.GetTempPath(), Guid.NewGuid().ToString("N") & ".xls")
+        File.WriteAllLines(hoja, {"Celular" & vbTab & "Centro" & vbTab & "Usuario"})
+        CType(Parte(m, "TextBox3"), TextBox).Text = hoja
+        Clic(m, "Button7")
+        Assert.Equal("Archivo no Corresponde. La columna Celular contiene caracter inválido.", d.Textos.Last())
+        File.WriteAllLines(hoja, {"911111111" & vbTab & "Ventas" & vbTab & "Ana", "922222222" & vbTab & "Finanzas"})
+        Clic(m, "Button7")
+        Assert.Equal("Datos Cargados", d.Textos.Last())
+        Assert.Equal({"911111111|Ventas|Ana", "922222222|Finanzas|"}, Celdas(m, "grid"))
+        Assert.Equal({"Finanzas", "Ventas"}, CType(Parte(m, "ListBox1"), ListBox).Items.Cast(Of Object).Select(Function(x) x.ToString).OrderBy(Function(x) x))
+        File.Delete(hoja)
+    End Sub
 End Class

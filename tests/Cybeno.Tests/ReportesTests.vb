@@ -41,6 +41,13 @@ Public Class ReportesTests
         Dim fila As Integer = Celdas(f7).ToList().FindIndex(Function(c) c.StartsWith("01.- Cargo Fijo"))
         g.GetType().GetMethod("OnCellContentDoubleClick", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).Invoke(g, {New DataGridViewCellEventArgs(2, fila)})
         Assert.Equal({"911111111|0|10000|-1000", "922222222|0|8000|0"}, Celdas(Forma("detalleconceptos")))
+        Dim xls As String = Path.Combine(Path.GetTempPath(), Guid.NewGuid().ToString("N") & ".xls")
+        d.Archivos.Enqueue(xls)
+        Clic(f7, "ExportarAXLSToolStripMenuItem")
+        Assert.Equal("Archivo Guardado", d.Textos.Last())
+        Assert.Equal({"GRUPO", "SUBGRUPO", "CONCEPTO", "NETO ($)", "DESCTO ($)", "IVA ($)", "TOTAL ($)"}, File.ReadAllLines(xls)(0).Split(ControlChars.Tab))
+        Assert.Equal("02.- Trafico" & vbTab & "02. Item" & vbTab & "Llamadas" & vbTab & "360" & vbTab & "0" & vbTab & "68.4" & vbTab & "428.4", File.ReadAllLines(xls)(2))
+        File.Delete(xls)
     End Sub
 
     <Fact>
