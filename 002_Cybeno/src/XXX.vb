@@ -3,8 +3,10 @@
 ''' CambiaDatos (nombre, the cost centre, or a TRADUCCI campo), with the IVA rule of Form6.
 ''' </summary>
 Public Class XXX
+    Inherits Listado
 
     Private Sub XXX_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
+        Me.Text = "Resumen General"
         Dim ii As item = inicial.ComboBox1.Items(inicial.ComboBox1.SelectedIndex)
         Dim campo As item = CambiaDatos.ComboBox2.Items(CambiaDatos.ComboBox2.SelectedIndex)
         Label1.Text = "Fecha de Emisión: " & inicial.ComboBox1.Text & "   Cliente: " & inicial.ComboBox2.Text

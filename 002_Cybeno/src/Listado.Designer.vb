@@ -1,5 +1,5 @@
 <Global.Microsoft.VisualBasic.CompilerServices.DesignerGenerated()> _
-Partial Class XXX
+Partial Class Listado
     Inherits System.Windows.Forms.Form
 
     'Form overrides dispose to clean up the component list.
@@ -35,9 +35,10 @@ Partial Class XXX
         Me.DataGridView1.ReadOnly = True
         Me.DataGridView1.BackgroundColor = System.Drawing.Color.AliceBlue
         Me.DataGridView1.AutoSizeColumnsMode = System.Windows.Forms.DataGridViewAutoSizeColumnsMode.AllCells
+        Me.DataGridView1.Anchor = CType(System.Windows.Forms.AnchorStyles.Top Or System.Windows.Forms.AnchorStyles.Bottom Or System.Windows.Forms.AnchorStyles.Left Or System.Windows.Forms.AnchorStyles.Right, System.Windows.Forms.AnchorStyles)
         Me.DataGridView1.Name = "DataGridView1"
         '
-        'XXX
+        'Listado
         '
         Me.AutoScaleDimensions = New System.Drawing.SizeF(6.0!, 13.0!)
         Me.AutoScaleMode = System.Windows.Forms.AutoScaleMode.Font
@@ -45,9 +46,8 @@ Partial Class XXX
         Me.ClientSize = New System.Drawing.Size(700, 420)
         Me.Controls.Add(Me.DataGridView1)
         Me.Controls.Add(Me.Label1)
-        Me.Name = "XXX"
+        Me.Name = "Listado"
         Me.StartPosition = System.Windows.Forms.FormStartPosition.CenterScreen
-        Me.Text = "Resumen General"
         Me.ResumeLayout(False)
         Me.PerformLayout()
 
