@@ -60,11 +60,13 @@ Public Class MantenedorTests
         CType(Parte(m, "TextBox3"), TextBox).Text = hoja
         Clic(m, "Button7")
         Assert.Equal("Archivo no Corresponde. La columna Celular contiene caracter inválido.", d.Textos.Last())
-        File.WriteAllLines(hoja, {"911111111" & vbTab & "Ventas" & vbTab & "Ana", "922222222" & vbTab & "Finanzas"})
+        ' The sheet leaves out 922222222, which compara.exe then adds from the loaded folio.
+        File.WriteAllLines(hoja, {"911111111" & vbTab & "Ventas" & vbTab & "Ana"})
         Clic(m, "Button7")
         Assert.Equal("Datos Cargados", d.Textos.Last())
-        Assert.Equal({"911111111|Ventas|Ana", "922222222|Finanzas|"}, Celdas(m, "grid"))
-        Assert.Equal({"Finanzas", "Ventas"}, CType(Parte(m, "ListBox1"), ListBox).Items.Cast(Of Object).Select(Function(x) x.ToString).OrderBy(Function(x) x))
+        Assert.Contains("Existen 1 Celulares no considerados en su Archivo de Carga Masiva los que deberá asociar manualmente", d.Textos)
+        Assert.Equal({"911111111|Ventas|Ana", "922222222||"}, Celdas(m, "grid"))
+        Assert.Contains("Ventas", CType(Parte(m, "ListBox1"), ListBox).Items.Cast(Of Object).Select(Function(x) x.ToString))
         File.Delete(hoja)
     End Sub
 End Class
