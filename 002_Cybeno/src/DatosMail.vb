@@ -6,21 +6,26 @@ Imports System.IO
 ''' </summary>
 Public Class DatosMail
 
+    ''' <summary>The fields in the order of datosmai's columns.</summary>
+    Private ReadOnly Property Cajas As TextBox()
+        Get
+            Return {TextBox1, TextBox2, TextBox3, TextBox4, TextBox5, TextBox6, TextBox7}
+        End Get
+    End Property
+
     Private Sub DatosMail_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
         If File.Exists(Application.StartupPath & "\datosmai.dbf") Then
             Dim dt As DataTable = Consultar("select mailserver, mailorigen, user, pass, asunto, mensaje, carpeta from datosmai")
             If dt.Rows.Count > 0 Then
-                Dim cajas() As TextBox = {TextBox1, TextBox2, TextBox3, TextBox4, TextBox5, TextBox6, TextBox7}
-                For i As Integer = 0 To cajas.Length - 1
-                    cajas(i).Text = dt.Rows(0)(i).ToString
+                For i As Integer = 0 To Cajas.Length - 1
+                    Cajas(i).Text = dt.Rows(0)(i).ToString
                 Next
             End If
         End If
     End Sub
 
     Private Sub Button1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button1.Click
-        Dim cajas() As TextBox = {TextBox1, TextBox2, TextBox3, TextBox4, TextBox5, TextBox6, TextBox7}
-        For Each caja As TextBox In cajas
+        For Each caja As TextBox In Cajas
             If Trim(caja.Text) = "" Then
                 MessageBox.Show("Debe completar todos los campos", "Error", MessageBoxButtons.OK, MessageBoxIcon.Error)
                 Exit Sub

@@ -118,34 +118,31 @@ Namespace ADODB
                     If target.Success Then
                         Dim n As Integer = cmd.ExecuteNonQuery()
                         Dim t As DbfTable = tables(target.Groups(1).Value)
-                        Dim rows As New List(Of Object())
                         Using read As New SqliteCommand("select * from """ & target.Groups(1).Value & """", db)
-                            Using r As SqliteDataReader = read.ExecuteReader()
-                                While r.Read()
-                                    Dim row(r.FieldCount - 1) As Object
-                                    r.GetValues(row)
-                                    rows.Add(row)
-                                End While
-                            End Using
+                            If t.Fields IsNot Nothing Then Dbf.Write(t.File, t.Fields, Rows(read, New List(Of String)))
                         End Using
-                        If t.Fields IsNot Nothing Then Dbf.Write(t.File, t.Fields, rows)
                         Return New Recordset(New List(Of String), New List(Of Object()), n)
                     End If
-                    Using r As SqliteDataReader = cmd.ExecuteReader()
-                        Dim names As New List(Of String)
-                        For i As Integer = 0 To r.FieldCount - 1
-                            names.Add(r.GetName(i))
-                        Next
-                        Dim rows As New List(Of Object())
-                        While r.Read()
-                            Dim row(r.FieldCount - 1) As Object
-                            r.GetValues(row)
-                            rows.Add(row)
-                        End While
-                        Return New Recordset(names, rows, -1)
-                    End Using
+                    Dim names As New List(Of String)
+                    Return New Recordset(names, Rows(cmd, names), -1)
                 End Using
             End Using
+        End Function
+
+        ''' <summary>The rows a query returns; its column names are added to names.</summary>
+        Private Shared Function Rows(ByVal cmd As SqliteCommand, ByVal names As List(Of String)) As List(Of Object())
+            Dim result As New List(Of Object())
+            Using r As SqliteDataReader = cmd.ExecuteReader()
+                For i As Integer = 0 To r.FieldCount - 1
+                    names.Add(r.GetName(i))
+                Next
+                While r.Read()
+                    Dim row(r.FieldCount - 1) As Object
+                    r.GetValues(row)
+                    result.Add(row)
+                End While
+            End Using
+            Return result
         End Function
 
         ''' <summary>
