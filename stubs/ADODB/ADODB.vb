@@ -62,8 +62,11 @@ Namespace ADODB
             Return ""
         End Function
 
-        ''' <summary>The file of a table in this connection's folder, whatever the case of its name.</summary>
-        Friend Function TableFile(ByVal name As String) As String
+        ''' <summary>
+        ''' The file of a table in this connection's folder, whatever the case of its name, or
+        ''' Nothing. Not an ADO member: the companion stand-ins ask it whether a table exists.
+        ''' </summary>
+        Public Function TableFile(ByVal name As String) As String
             Dim ext As String = If(IsText, ".txt", ".dbf")
             For Each f As String In Directory.GetFiles(Folder)
                 If String.Equals(Path.GetFileName(f), name & ext, StringComparison.OrdinalIgnoreCase) Then Return f

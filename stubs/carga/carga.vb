@@ -17,7 +17,7 @@ Module carga
         cn.ConnectionString = "DefaultDir=" & Path.GetDirectoryName(tabla) & ";Driver={Microsoft dBASE Driver (*.dbf)}"
         cn.Open()
         Dim cmd As New ADODB.Command With {.ActiveConnection = cn}
-        If Not Array.Exists(Directory.GetFiles(Path.GetDirectoryName(tabla)), Function(f) Path.GetFileName(f).ToLowerInvariant() = "historia.dbf") Then
+        If cn.TableFile("historia") Is Nothing Then
             cmd.CommandText = "CREATE TABLE historia (NOMBRE VARCHAR(50), CODIGO NUMBER,FOLIO NUMBER, RUT VARCHAR(15), CELULAR NUMBER, CICLO NUMBER,GRUPO VARCHAR(55) ,ITEM VARCHAR(50), PLAN VARCHAR(3), CONCEPTO VARCHAR(50), DISCADO VARCHAR(12) NULL, DESTINO VARCHAR(20) NULL, FECHA_LLAM VARCHAR(9), HORA_LLAM VARCHAR(8) ,HORARIO VARCHAR(1), DURAC VARCHAR(20) NULL, VALOR NUMBER,DESCUE NUMBER, SOBRECA NUMBER, MARCA NUMBER)"
             cmd.Execute()
         End If
