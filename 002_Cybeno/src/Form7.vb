@@ -63,7 +63,7 @@ Public Class Form7
         Me.Cursor = Cursors.Default
     End Sub
 
-    Private Sub DataGridView1_CellContentDoubleClick(ByVal sender As Object, ByVal e As System.Windows.Forms.DataGridViewCellEventArgs) Handles DataGridView1.CellContentDoubleClick
+    Private Sub DataGridView1_CellDoubleClick(ByVal sender As Object, ByVal e As System.Windows.Forms.DataGridViewCellEventArgs) Handles DataGridView1.CellDoubleClick
         If e.ColumnIndex = 2 Then
             ' Only a double-click on the CONCEPTO column reacts. The concept goes to Label1 and
             ' its subgroup to Label2 before detalleconceptos is shown.

@@ -481,7 +481,7 @@ Public Class inicial
 
             Loop
         Catch tae As Threading.ThreadAbortException
-
+            Progreso.Close()
         End Try
 
     End Sub

@@ -171,7 +171,7 @@ Public Class mantenedorCentrodeCosto
         If ListBox1.SelectedIndex <> "-1" Then
             Dim item As String = ""
             Dim indice As Integer
-            For Each indice In ListBox1.SelectedIndices
+            For Each indice In ListBox1.SelectedIndices.Cast(Of Integer).ToArray()
                 item = ListBox1.Items.Item(indice)
                 ListBox1.Items.RemoveAt(indice)
             Next
@@ -278,7 +278,7 @@ Public Class mantenedorCentrodeCosto
         If ListBox2.SelectedIndex <> "-1" Then
             Dim item As String = ""
             Dim indice As Integer
-            For Each indice In ListBox2.SelectedIndices
+            For Each indice In ListBox2.SelectedIndices.Cast(Of Integer).ToArray()
                 item = ListBox2.Items.Item(indice)
                 ListBox2.Items.RemoveAt(indice)
             Next

@@ -16,6 +16,10 @@ Public Class InicialTests
         Return CType(Parte(dueño, nombre), Control).Text
     End Function
 
+    Private Sub SinProgreso()
+        Assert.DoesNotContain(Application.OpenForms.Cast(Of Form), Function(f) TypeOf f Is Cybeno.Progreso)
+    End Sub
+
     <Fact>
     Public Sub CargarArchivoLlenaListasYRegistraLaCarga()
         Dim ini As Form = Cargar(d, Linea(123, 130512, 911111111, "01.- Cargo Fijo", "Plan fijo", 10000), Linea(123, 130512, 922222222, "02.- Trafico", "Llamadas", 360))
@@ -26,6 +30,7 @@ Public Class InicialTests
         Assert.Equal({"18/05/12"}, CType(Parte(ini, "ComboBox1"), ComboBox).Items.Cast(Of Object).Select(Function(x) x.ToString))
         Assert.Equal("123.dbf", CType(Parte(ini, "ComboBox1"), ComboBox).Items(0).Value)
         Assert.Equal({"4455"}, CType(Parte(ini, "ComboBox2"), ComboBox).Items.Cast(Of Object).Select(Function(x) x.ToString))
+        SinProgreso()
     End Sub
 
     <Fact>
@@ -39,6 +44,7 @@ Public Class InicialTests
         File.Delete(Path.Combine(Carpeta, "base.dbf"))
         Cargar(d, Linea(123, 130512, 911111111, "01.- Cargo Fijo", "Plan fijo", 99999))
         Assert.Equal(99999.0, Consultar("select valor from 123").Rows(0)(0))
+        SinProgreso()
     End Sub
 
     <Fact>

@@ -12,6 +12,14 @@ Public Class MantenedorTests
         Limpiar()
     End Sub
 
+    ''' <summary>Opens the maintainer from inicial's menu, on the tab given.</summary>
+    Private Function Mantenedor(ByVal ini As Form, ByVal pestaña As Integer) As Form
+        Clic(ini, "CentrosDeCostoToolStripMenuItem")
+        Dim m As Form = Forma("mantenedorCentrodeCosto")
+        CType(Parte(m, "TabControl1"), TabControl).SelectedIndex = pestaña
+        Return m
+    End Function
+
     <Fact>
     Public Sub ListaCadaCelularYGuardaSuCentro()
         Dim ini As Form = Cargar(d, Linea(123, 130512, 911111111, "01.- Cargo Fijo", "Plan fijo", 10000), Linea(123, 130512, 922222222, "01.- Cargo Fijo", "Plan fijo", 10000))
@@ -33,15 +41,31 @@ Public Class MantenedorTests
     End Sub
 
     <Fact>
+    Public Sub QuitarBorraElCentroYElUsuarioElegidos()
+        Dim ini As Form = Cargar(d, Linea(123, 130512, 911111111, "01.- Cargo Fijo", "Plan fijo", 10000))
+        Dim m As Form = Mantenedor(ini, 0)
+        For Each lista As String() In {New String() {"0", "TextBox1", "Button1", "ListBox1", "Button2", "centrocosto.txt"}, New String() {"1", "TextBox2", "Button5", "ListBox2", "Button6", "usuario.txt"}}
+            CType(Parte(m, "TabControl1"), TabControl).SelectedIndex = CInt(lista(0))
+            For Each nombre As String In {"Ventas", "Finanzas"}
+                CType(Parte(m, lista(1)), TextBox).Text = nombre
+                Clic(m, lista(2))
+            Next
+            Dim l As ListBox = Parte(m, lista(3))
+            l.SelectedIndex = l.Items.IndexOf("Ventas")
+            Clic(m, lista(4))
+            Assert.Equal({"Finanzas"}, l.Items.Cast(Of Object).Select(Function(x) x.ToString))
+            Assert.Equal({"Finanzas"}, File.ReadAllLines(Path.Combine(Carpeta, lista(5))))
+        Next
+    End Sub
+
+    <Fact>
     Public Sub BorrarUltimoCicloLoQuitaDeHistoria()
         ' base keeps the last load when the user declines to load a folio again.
         Dim ini As Form = Cargar(d, Linea(123, 130512, 911111111, "01.- Cargo Fijo", "Plan fijo", 10000))
         Cargar(d, Linea(124, 130612, 911111111, "01.- Cargo Fijo", "Plan fijo", 10000))
         d.Respuestas.Enqueue(DialogResult.Cancel)
         Cargar(d, Linea(124, 130612, 911111111, "01.- Cargo Fijo", "Plan fijo", 10000))
-        Clic(ini, "CentrosDeCostoToolStripMenuItem")
-        Dim m As Form = Forma("mantenedorCentrodeCosto")
-        CType(Parte(m, "TabControl1"), TabControl).SelectedIndex = 3
+        Dim m As Form = Mantenedor(ini, 3)
         d.Respuestas.Enqueue(DialogResult.OK)
         Clic(m, "Button11")
         Assert.Equal("Datos Eliminados", d.Textos.Last())
@@ -52,9 +76,7 @@ Public Class MantenedorTests
     <Fact>
     Public Sub CargaDesdeExcelReemplazaLasAsignaciones()
         Dim ini As Form = Cargar(d, Linea(123, 130512, 911111111, "01.- Cargo Fijo", "Plan fijo", 10000), Linea(123, 130512, 922222222, "01.- Cargo Fijo", "Plan fijo", 10000))
-        Clic(ini, "CentrosDeCostoToolStripMenuItem")
-        Dim m As Form = Forma("mantenedorCentrodeCosto")
-        CType(Parte(m, "TabControl1"), TabControl).SelectedIndex = 2
+        Dim m As Form = Mantenedor(ini, 2)
         Dim hoja As String = Path.Combine(Path.GetTempPath(), Guid.NewGuid().ToString("N") & ".xls")
         File.WriteAllLines(hoja, {"Celular" & vbTab & "Centro" & vbTab & "Usuario"})
         CType(Parte(m, "TextBox3"), TextBox).Text = hoja

@@ -48,14 +48,31 @@ Module Programa
         Return "EMPRESA DEMO S.A.;4455;" & folio & ";76.111.111-1;" & celular & ";" & ciclo & ";" & grupo & ";" & grupo.Substring(0, 3) & " Item;P1;" & concepto & ";" & llamada & ";" & valor & ";" & descue & ";0;0"
     End Function
 
-    ''' <summary>Loads billing lines through inicial.Button1, as the user does; returns inicial.</summary>
+    ''' <summary>
+    ''' Loads billing lines through inicial.Button1, as the user does, and waits for the end of the
+    ''' thread that shows its progress window; returns inicial.
+    ''' </summary>
     Public Function Cargar(ByVal dialogos As Dialogos, ByVal ParamArray lineas() As String) As Form
         Dim ini As Form = Forma("inicial")
         If Not ini.Visible Then ini.Show()
         dialogos.Archivos.Enqueue(Factura(lineas))
         Clic(ini, "Button1")
+        CType(Parte(ini, "hilo"), Threading.Thread).Join()
         Return ini
     End Function
+
+    ''' <summary>
+    ''' A double-click of the mouse on a cell of a grid: the pointer is put on the cell and the grid
+    ''' gets the button messages of two clicks, as the X driver hands them on.
+    ''' </summary>
+    Public Sub DobleClic(ByVal g As DataGridView, ByVal columna As Integer, ByVal fila As Integer)
+        Dim celda As Rectangle = g.GetCellDisplayRectangle(columna, fila, False)
+        Dim punto As New Point(celda.X + celda.Width \ 2, celda.Y + celda.Height \ 2)
+        Cursor.Position = g.PointToScreen(punto)
+        For Each mensaje As Integer In {&H201, &H202, &H203, &H202}
+            g.GetType().GetMethod("WndProc", Todo).Invoke(g, {Message.Create(g.Handle, mensaje, New IntPtr(1), New IntPtr(punto.Y << 16 Or punto.X))})
+        Next
+    End Sub
 
     Public Function Consultar(ByVal sql As String) As DataTable
         Return Cybeno.modulo.Consultar(sql)

@@ -39,7 +39,7 @@ Public Class ReportesTests
         Assert.Contains("02.- Trafico|02. Item|Llamadas|360|0|68.4|428.4", Celdas(f7))
         Dim g As DataGridView = Parte(f7, "DataGridView1")
         Dim fila As Integer = Celdas(f7).ToList().FindIndex(Function(c) c.StartsWith("01.- Cargo Fijo"))
-        g.GetType().GetMethod("OnCellContentDoubleClick", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).Invoke(g, {New DataGridViewCellEventArgs(2, fila)})
+        DobleClic(g, 2, fila)
         Assert.Equal({"911111111|0|10000|-1000", "922222222|0|8000|0"}, Celdas(Forma("detalleconceptos")))
         Dim xls As String = Path.Combine(Path.GetTempPath(), Guid.NewGuid().ToString("N") & ".xls")
         d.Archivos.Enqueue(xls)
