@@ -756,19 +756,19 @@ Public Class mantenedorCentrodeCosto
             condbf.ConnectionString = "DefaultDir=" & ruta & ";Driver={Microsoft dBASE Driver (*.dbf)};SourceType=DBF;SourceDB=" & ruta
 
             condbf.Open()
-            comdbf.CommandText = "select distinct ciclo from base"
+            comdbf.CommandText = "select ciclo from CARGAS"
             comdbf.ActiveConnection = condbf
             registros = comdbf.Execute
-            ' Only the first ciclo returned from base is passed to borrar.exe. When base has no
-            ' rows, nothing is deleted and the user is told so.
+            ' The ciclo of the last row of CARGAS, the last file loaded, is passed to borrar.exe.
+            ' When CARGAS has no rows, nothing is deleted and the user is told so.
             If (Not registros.EOF) Then
-                ciclo = registros.Fields("ciclo").Value.ToString
+                Do : ciclo = registros.Fields("ciclo").Value.ToString : registros.MoveNext() : Loop Until registros.EOF
                 condbf.Close()
                 dir = Chr(34) & ruta & Chr(34)
                 auxc = Chr(34) & ciclo & Chr(34)
                 carga = "borrar.exe " & dir & " " & auxc
                 ' The third argument makes Shell wait until borrar.exe exits. Because of that, the
-                ' historia queries below read what it left behind.
+                ' queries below read what it left behind.
                 Shell(carga, AppWinStyle.Hide, True)
 
                 ''''''''''''''''''''''''''''
@@ -777,7 +777,7 @@ Public Class mantenedorCentrodeCosto
                 condbf.ConnectionString = "DefaultDir=" & ruta & ";Driver={Microsoft dBASE Driver (*.dbf)};SourceType=DBF;SourceDB=" & ruta
                 condbf.Open()
 
-                comdbf.CommandText = "select distinct ciclo from historia"
+                comdbf.CommandText = "select distinct ciclo, folio from CARGAS"
                 comdbf.ActiveConnection = condbf
                 registros = comdbf.Execute
                 inicial.ComboBox1.Items.Clear()
@@ -789,15 +789,15 @@ Public Class mantenedorCentrodeCosto
                     ' makes Substring throw.
                     If registros.Fields("ciclo").Value.ToString.Substring(0, 2) = "13" Then
                         aux = "18/" & registros.Fields("ciclo").Value.ToString.Substring(2, 2) & "/" & registros.Fields("ciclo").Value.ToString.Substring(4, 2)
-                        inicial.ComboBox1.Items.Add(New item(registros.Fields("ciclo").Value.ToString, aux))
+                        inicial.ComboBox1.Items.Add(New item(registros.Fields("folio").Value.ToString, aux))
                         registros.MoveNext()
                     ElseIf registros.Fields("ciclo").Value.ToString.Substring(0, 2) = "20" Then
                         aux = "25/" & registros.Fields("ciclo").Value.ToString.Substring(2, 2) & "/" & registros.Fields("ciclo").Value.ToString.Substring(4, 2)
-                        inicial.ComboBox1.Items.Add(New item(registros.Fields("ciclo").Value.ToString, aux))
+                        inicial.ComboBox1.Items.Add(New item(registros.Fields("folio").Value.ToString, aux))
                         registros.MoveNext()
                     Else
                         aux = "07/" & registros.Fields("ciclo").Value.ToString.Substring(1, 2) & "/" & registros.Fields("ciclo").Value.ToString.Substring(3, 2)
-                        inicial.ComboBox1.Items.Add(New item(registros.Fields("ciclo").Value.ToString, aux))
+                        inicial.ComboBox1.Items.Add(New item(registros.Fields("folio").Value.ToString, aux))
                         registros.MoveNext()
                     End If
 

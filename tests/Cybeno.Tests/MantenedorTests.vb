@@ -59,18 +59,34 @@ Public Class MantenedorTests
     End Sub
 
     <Fact>
-    Public Sub BorrarUltimoCicloLoQuitaDeHistoria()
-        ' base keeps the last load when the user declines to load a folio again.
+    Public Sub BorrarUltimoArchivoCargadoLoQuitaDeTodo()
         Dim ini As Form = Cargar(d, Linea(123, 130512, 911111111, "01.- Cargo Fijo", "Plan fijo", 10000))
-        Cargar(d, Linea(124, 130612, 911111111, "01.- Cargo Fijo", "Plan fijo", 10000))
-        d.Respuestas.Enqueue(DialogResult.Cancel)
-        Cargar(d, Linea(124, 130612, 911111111, "01.- Cargo Fijo", "Plan fijo", 10000))
+        Cargar(d, Linea(124, 130612, 911111111, "01.- Cargo Fijo", "Plan fijo", 20000))
         Dim m As Form = Mantenedor(ini, 3)
         d.Respuestas.Enqueue(DialogResult.OK)
         Clic(m, "Button11")
         Assert.Equal("Datos Eliminados", d.Textos.Last())
         Assert.Equal({130512.0}, Consultar("select distinct ciclo from historia").Rows.Cast(Of DataRow).Select(Function(r) r(0)))
-        Assert.Equal({"18/05/12"}, CType(Parte(ini, "ComboBox1"), ComboBox).Items.Cast(Of Object).Select(Function(x) x.ToString))
+        Assert.Equal({130512.0}, Consultar("select ciclo from cargas").Rows.Cast(Of DataRow).Select(Function(r) r(0)))
+        Assert.False(File.Exists(Path.Combine(Carpeta, "124.dbf")))
+        Dim fechas As ComboBox = Parte(ini, "ComboBox1")
+        Assert.Equal({"18/05/12"}, fechas.Items.Cast(Of Object).Select(Function(x) x.ToString))
+        Assert.Equal("123.dbf", fechas.Items(0).Value)
+        Elegir(ini, "ComboBox1", "18/05/12")
+        Elegir(ini, "ComboBox2", "4455")
+        Clic(ini, "Button2")
+        Assert.Equal({"01.- Cargo Fijo|10,000|0|1,900|11,900"}, Celdas(Forma("ConsumoGeneral")))
+    End Sub
+
+    <Fact>
+    Public Sub CargaTrasEliminarTodoLlegaAHistoria()
+        Dim ini As Form = Cargar(d, Linea(123, 130512, 911111111, "01.- Cargo Fijo", "Plan fijo", 10000))
+        Dim m As Form = Mantenedor(ini, 3)
+        d.Respuestas.Enqueue(DialogResult.OK)
+        Clic(m, "Button12")
+        Assert.Equal(0, Consultar("select * from historia").Rows.Count)
+        Cargar(d, Linea(124, 130612, 911111111, "01.- Cargo Fijo", "Plan fijo", 10000))
+        Assert.Equal({130612.0}, Consultar("select ciclo from historia").Rows.Cast(Of DataRow).Select(Function(r) r(0)))
     End Sub
 
     <Fact>
