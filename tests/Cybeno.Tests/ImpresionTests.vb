@@ -3,18 +3,7 @@
 ''' for a small data set and, with more rows than a page holds, the pages they carry on to.
 ''' </summary>
 Public Class ImpresionTests
-    Implements IDisposable
-
-    Private ReadOnly d As New Dialogos
-
-    Public Sub New()
-        Limpiar()
-    End Sub
-
-    Public Sub Dispose() Implements IDisposable.Dispose
-        d.Dispose()
-        Limpiar()
-    End Sub
+    Inherits Prueba
 
     Private Sub Vista(ByVal reporte As Form, ByVal menu As String)
         Clic(reporte, menu)

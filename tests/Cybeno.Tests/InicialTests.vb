@@ -1,16 +1,5 @@
 Public Class InicialTests
-    Implements IDisposable
-
-    Private ReadOnly d As New Dialogos
-
-    Public Sub New()
-        Limpiar()
-    End Sub
-
-    Public Sub Dispose() Implements IDisposable.Dispose
-        d.Dispose()
-        Limpiar()
-    End Sub
+    Inherits Prueba
 
     Private Function Texto(ByVal dueño As Form, ByVal nombre As String) As String
         Return CType(Parte(dueño, nombre), Control).Text

@@ -1,16 +1,5 @@
 Public Class MantenedorTests
-    Implements IDisposable
-
-    Private ReadOnly d As New Dialogos
-
-    Public Sub New()
-        Limpiar()
-    End Sub
-
-    Public Sub Dispose() Implements IDisposable.Dispose
-        d.Dispose()
-        Limpiar()
-    End Sub
+    Inherits Prueba
 
     ''' <summary>Opens the maintainer from inicial's menu, on the tab given.</summary>
     Private Function Mantenedor(ByVal ini As Form, ByVal pestaña As Integer) As Form

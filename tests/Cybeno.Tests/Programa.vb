@@ -79,6 +79,25 @@ Module Programa
     End Function
 End Module
 
+''' <summary>
+''' What every test of the program starts and ends with: the data files and forms of an earlier
+''' test removed, and its dialogs answered by d.
+''' </summary>
+Public MustInherit Class Prueba
+    Implements IDisposable
+
+    Protected ReadOnly d As New Dialogos
+
+    Public Sub New()
+        Limpiar()
+    End Sub
+
+    Public Sub Dispose() Implements IDisposable.Dispose
+        d.Dispose()
+        Limpiar()
+    End Sub
+End Class
+
 Module Datos
     ''' <summary>
     ''' A first session closed with Salir, which leaves the empty tables (TRADUCCI among them, given one

@@ -1,16 +1,5 @@
 Public Class ReportesTests
-    Implements IDisposable
-
-    Private ReadOnly d As New Dialogos
-
-    Public Sub New()
-        Limpiar()
-    End Sub
-
-    Public Sub Dispose() Implements IDisposable.Dispose
-        d.Dispose()
-        Limpiar()
-    End Sub
+    Inherits Prueba
 
     <Fact>
     Public Sub ConsumoGeneralMuestraClienteYSumaPorGrupo()
