@@ -201,6 +201,7 @@ namespace ConsoleApplication1
                 } while (listFile != null);
                 objReader.Close();
                 int y;
+                string noEnviados = "";
                 foreach (string s in Lista)
                 {
                     // Every ';' in a line triggers a send. The text before it is the recipient and
@@ -217,22 +218,24 @@ namespace ConsoleApplication1
                             msg.Attachments.Add(attch);
                             try
                             {
-                                // Send failures are ignored, and the loop continues with the next
-                                // entry.
+                                // A send failure is noted for the final message, and the loop
+                                // continues with the next entry.
                                 SmtpServer.Send(msg);
                             }
-                            catch (Exception)
+                            catch (Exception ex)
                             {
+                                noEnviados += "\n" + s.Substring(y + 1) + ": " + ex.Message;
                             }
                             // The same message object is reused, so recipients and attachments are
-                            // cleared after each send.
+                            // cleared after each send, and the attachment closes its file.
                             msg.To.Clear();
                             msg.Attachments.Clear();
+                            attch.Dispose();
                         }
                     }
                 }
                 string hora_termino = DateAndTime.Now.TimeOfDay.ToString();
-                Interaction.MsgBox("Envio Finalizado, se envio durante las " + hora_inicio + " y las " + hora_termino, MsgBoxStyle.OkOnly, null);
+                Interaction.MsgBox("Envio Finalizado, se envio durante las " + hora_inicio + " y las " + hora_termino + (noEnviados == "" ? "" : "\nNo se enviaron:" + noEnviados), MsgBoxStyle.OkOnly, null);
             }
         }
     }
