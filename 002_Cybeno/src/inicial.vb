@@ -55,7 +55,7 @@ Public Class inicial
                 Catch ex As Exception
                     MessageBox.Show("E002 Error al Crear Base de Datos Temporal.", "Error", MessageBoxButtons.OK, MessageBoxIcon.Error)
                     If Not condbf.State = ADODB.ObjectStateEnum.adStateClosed Then condbf.Close()
-                    If hilo.IsAlive Then hilo.Abort()
+                    If hilo.IsAlive Then hilo.Interrupt()
                     Exit Sub
                 End Try
 
@@ -126,7 +126,7 @@ Public Class inicial
 
                 End If
             Catch ex As Exception
-                If hilo.IsAlive Then hilo.Abort()
+                If hilo.IsAlive Then hilo.Interrupt()
                 MsgBox("No es posible recalcular a este Cliente, se seguirá el proceso si recalcular")
                 CheckBox1.Checked = False
 
@@ -151,7 +151,7 @@ Public Class inicial
                 Catch ex As Exception
                     MessageBox.Show("E002 Error al Crear Base de Datos Temporal.", "Error", MessageBoxButtons.OK, MessageBoxIcon.Error)
                     If Not condbf.State = ADODB.ObjectStateEnum.adStateClosed Then condbf.Close()
-                    If hilo.IsAlive Then hilo.Abort()
+                    If hilo.IsAlive Then hilo.Interrupt()
                     Exit Sub
                 End Try
 
@@ -180,7 +180,7 @@ Public Class inicial
 
             condbf.Close()
             If System.IO.File.Exists(ruta & "\" & su) And bandera = 1 Then
-                If hilo.IsAlive Then hilo.Abort()
+                If hilo.IsAlive Then hilo.Interrupt()
                 If MsgBox("La información ya existe, desea volver a cargarla", MsgBoxStyle.OkCancel, "ADVERTENCIA") = MsgBoxResult.Ok Then
 
                     System.IO.File.Delete(ruta & "\" & su)
@@ -229,7 +229,7 @@ Public Class inicial
 
             barralabel3.Text = "Datos Listos"
             Me.Cursor = Cursors.Default
-            hilo.Abort()
+            hilo.Interrupt()
         End If
 
 
@@ -471,6 +471,7 @@ Public Class inicial
 
 
                 Threading.Thread.Sleep(100)
+                Application.DoEvents()
                 If cont1 = 5 And cont2 < 2 Then
                     MsgBox("Favor espere unos minutos, la información esta en proceso.")
 
@@ -480,7 +481,7 @@ Public Class inicial
 
 
             Loop
-        Catch tae As Threading.ThreadAbortException
+        Catch tae As Threading.ThreadInterruptedException
             Progreso.Close()
         End Try
 
