@@ -74,6 +74,7 @@ Public Class inicial
             condbf.Open()
             comdbf.CommandText = "select nombre,rut,ciclo,folio,codigo,marca from BASE"
             comdbf.ActiveConnection = condbf
+            Try
             lector = comdbf.Execute
             Label2.Text = lector.Fields("nombre").Value.ToString
             Label5.Text = lector.Fields("rut").Value.ToString
@@ -98,6 +99,12 @@ Public Class inicial
                 Label3.Text = "Ultimos Datos Cargados, de la factura N° " & lector.Fields("folio").Value.ToString & " con fecha de emisión: " & fecha
                 lector.MoveNext()
             End If
+            Catch ex As Exception
+                MessageBox.Show("E003 El archivo no tiene registros de facturación válidos.", "Error", MessageBoxButtons.OK, MessageBoxIcon.Error)
+                condbf.Close()
+                If hilo.IsAlive Then hilo.Interrupt()
+                Exit Sub
+            End Try
 
 
             'Verificar si se recalculan datos de cliente.
@@ -107,7 +114,7 @@ Public Class inicial
                 If retasa = 1 Then
 
 
-                    comdbf.CommandText = "SELECT SUM(valor)/" & TextBox1.Text * 60 & " as TARIFA  FROM base.dbf WHERE grupo like '01%' AND item like '01%' AND (concepto NOT like '%familiares%' or concepto NOT like '%falabella%')"
+                    comdbf.CommandText = "SELECT SUM(valor)/" & TextBox1.Text * 60 & " as TARIFA  FROM base.dbf WHERE grupo like '01%' AND item like '01%' AND (concepto NOT like '%familiares%' and concepto NOT like '%falabella%')"
                     comdbf.ActiveConnection = condbf
                     lector = comdbf.Execute
                     tarifa = lector.Fields("TARIFA").Value
@@ -175,7 +182,7 @@ Public Class inicial
             comdbf.CommandText = "INSERT INTO CARGAS values(" & codigo & ",'" & su & "'," & ciclo & ")"
 
             comdbf.ActiveConnection = condbf
-            comdbf.Execute()
+            If bandera = 0 Then comdbf.Execute()
             'Resgitro unico validacion de Registro unico
 
             condbf.Close()
@@ -335,6 +342,7 @@ Public Class inicial
             End If
         Catch ex As Exception
             MessageBox.Show("E000 No tiene suficientes Privilegios", "Error", MessageBoxButtons.OK, MessageBoxIcon.Error)
+            If Not condbf.State = ADODB.ObjectStateEnum.adStateClosed Then condbf.Close()
             Close()
         End Try
 

@@ -37,15 +37,26 @@ Public Class InicialTests
     End Sub
 
     <Fact>
+    Public Sub CargarArchivoSinRegistrosAvisaYDejaCargarOtro()
+        Cargar(d, "EMPRESA;4455;123;faltan campos")
+        Assert.Equal("E003 El archivo no tiene registros de facturación válidos.", d.Textos.Single())
+        SinProgreso()
+        Dim ini As Form = Cargar(d, Linea(123, 130512, 911111111, "01.- Cargo Fijo", "Plan fijo", 10000))
+        Assert.Equal({"18/05/12"}, CType(Parte(ini, "ComboBox1"), ComboBox).Items.Cast(Of Object).Select(Function(x) x.ToString))
+    End Sub
+
+    <Fact>
     Public Sub RecalcularRepartePorMinutosDelPlan()
         Dim ini As Form = Forma("inicial")
         ini.Show()
         CType(Parte(ini, "CheckBox1"), CheckBox).Checked = True
         CType(Parte(ini, "TextBox1"), TextBox).Text = "10"
         Cargar(d, Linea(123, 130512, 911111111, "01.- Plan", "Llamadas", 100, 0, "912222222;MOVIL;01/05/12;10:15:00;N;60"),
-               Linea(123, 130512, 911111111, "01.- Plan", "Cargo fijo", 1000))
-        ' Tarifa 1100 / 600 s; the calls cost 60 s of it and the fixed charge the other 540 s.
-        Assert.Equal({110.0, 990.0}, Consultar("select valor from 123 order by concepto desc").Rows.Cast(Of DataRow).Select(Function(r) Math.Round(CDbl(r(0)), 2)))
+               Linea(123, 130512, 911111111, "01.- Plan", "Cargo fijo", 1000),
+               Linea(123, 130512, 911111111, "01.- Plan", "Cuenta familiares", 500))
+        ' Tarifa 1100 / 600 s, the family plan left out; the calls cost 60 s of it and the fixed
+        ' charge the other 540 s.
+        Assert.Equal({110.0, 500.0, 990.0}, Consultar("select valor from 123 order by concepto desc").Rows.Cast(Of DataRow).Select(Function(r) Math.Round(CDbl(r(0)), 2)))
     End Sub
 
     <Fact>
