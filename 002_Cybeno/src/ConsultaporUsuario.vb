@@ -22,7 +22,7 @@ Public Class ConsultaporUsuario
         Dim comando As String
         While recorre_carga.EOF = False
             comando = "compara.exe " + Chr(34) + ruta + "\" + Chr(34) + " " + argumento(recorre_carga.Fields("folio").Value.ToString)
-            Shell(comando, AppWinStyle.Hide)
+            Shell(comando, AppWinStyle.Hide, True)
             System.Threading.Thread.Sleep(1000)
             recorre_carga.MoveNext()
         End While

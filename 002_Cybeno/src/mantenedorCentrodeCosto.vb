@@ -77,9 +77,8 @@ Public Class mantenedorCentrodeCosto
             recorre_carga = comdbf.Execute
             While Not recorre_carga.EOF
                 aux = "compara.exe " & Chr(34) & ruta & "\" & Chr(34) & " " & recorre_carga.Fields("folio").Value.ToString
-                ' Shell returns without waiting for compara.exe. The one-second pause is the only
-                ' spacing between runs.
-                Shell(aux, AppWinStyle.Hide)
+                ' Shell waits for compara.exe, so the grids below read what it added.
+                Shell(aux, AppWinStyle.Hide, True)
                 System.Threading.Thread.Sleep(1000)
                 recorre_carga.MoveNext()
             End While
@@ -97,7 +96,7 @@ Public Class mantenedorCentrodeCosto
             recorre_carga = comdbf.Execute
             While Not recorre_carga.EOF
                 aux = "compara.exe " & Chr(34) & ruta & "\" & Chr(34) & " " & recorre_carga.Fields("folio").Value.ToString
-                Shell(aux, AppWinStyle.Hide)
+                Shell(aux, AppWinStyle.Hide, True)
                 System.Threading.Thread.Sleep(1000)
                 recorre_carga.MoveNext()
             End While
@@ -356,12 +355,12 @@ Public Class mantenedorCentrodeCosto
         Dim patron As New Regex("[a-z]|[A-Z]") 'expersion regular
         Dim bandera As Boolean
         ' Row 1 is treated as data, so a header with letters rejects the sheet. The scan stops at
-        ' the first empty cell in column 1, the same place the load loop stops. Only ASCII letters
-        ' reject; accented letters, digits and symbols pass. A sheet whose first cell is empty
-        ' returns True with nothing checked.
+        ' the first empty cell in column 1, the same place the load loop stops. ASCII letters and
+        ' any cell that is not a number (such as 91-111) reject, since the load converts each cell
+        ' to a number. A sheet whose first cell is empty returns True with nothing checked.
         Do While CStr(HojaExcel.Cells(Fila, 1).value) <> ""
 
-            bandera = patron.IsMatch(HojaExcel.Cells(Fila, 1).value) 'evaluamos
+            bandera = patron.IsMatch(HojaExcel.Cells(Fila, 1).value) Or Not IsNumeric(HojaExcel.Cells(Fila, 1).value) 'evaluamos
             If bandera = True Then
                 Return False 'caracteres invalidos
             Else
@@ -439,8 +438,9 @@ Public Class mantenedorCentrodeCosto
             ''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''
             ' COPIANDO ARCHIVO PARA RESPALDO
             ''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''
-            archivo = Application.StartupPath & "\masiva.xls"
-            ' Excel opens this copy, not the chosen file. Each load overwrites masiva.xls.
+            archivo = Application.StartupPath & "\masiva" & Path.GetExtension(TextBox3.Text)
+            ' Excel opens this copy, not the chosen file, under the chosen file's extension. Each
+            ' load overwrites masiva.xls or masiva.xlsx.
             System.IO.File.Copy(TextBox3.Text, archivo, True)
             ''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''
             ' CREACION DE REFERENCIA DE EXCEL Y ABRIR ARCHIVO
@@ -453,6 +453,7 @@ Public Class mantenedorCentrodeCosto
             '''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''
             ' VALIDACION DE ARCHIVO FOLIO COLUMNA 1 INTEGER
             ''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''
+            Try
             If validarExcel(hoja) Then
                 Label3.Text = "Archivo Cargado:" & OpenFileDialog1.FileName.ToString
                 ruta = Application.StartupPath.ToString
@@ -502,7 +503,7 @@ Public Class mantenedorCentrodeCosto
                 ' GENERAcion DE COMPARA
                 ''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''
                 cargahc = "compara.exe " & Chr(34) & ruta & "\" & Chr(34)
-                Shell(cargahc, AppWinStyle.Hide)
+                Shell(cargahc, AppWinStyle.Hide, True)
                 System.Threading.Thread.Sleep(1000)
 
                 ''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''
@@ -549,12 +550,12 @@ Public Class mantenedorCentrodeCosto
                 comdbf.CommandText = "select distinct nombre from CENTROCO.DBF"
                 comdbf.ActiveConnection = condbf
                 lector = comdbf.Execute
-                ' True appends, so names already in centrocosto.txt are written again. The list
-                ' box then shows each of them twice.
+                ' True appends; a name that ListBox1, read from centrocosto.txt, already holds is
+                ' not written again.
                 Dim swsalida As New StreamWriter(Application.StartupPath & "\centrocosto.txt", True)
                 While Not lector.EOF
 
-                    swsalida.WriteLine(lector.Fields("nombre").Value.ToString) ' Escribe en el Buffer
+                    If Not ListBox1.Items.Contains(lector.Fields("nombre").Value.ToString) Then swsalida.WriteLine(lector.Fields("nombre").Value.ToString) ' Escribe en el Buffer
 
                     lector.MoveNext()
                 End While
@@ -569,7 +570,7 @@ Public Class mantenedorCentrodeCosto
 
                     ' A user cell left empty in the sheet is stored as "" and written here as a
                     ' blank line.
-                    swsalida2.WriteLine(lector.Fields("usuario").Value.ToString) ' Escribe en el Buffer
+                    If Not ListBox2.Items.Contains(lector.Fields("usuario").Value.ToString) Then swsalida2.WriteLine(lector.Fields("usuario").Value.ToString) ' Escribe en el Buffer
 
                     lector.MoveNext()
                 End While
@@ -609,13 +610,15 @@ Public Class mantenedorCentrodeCosto
 
             End If
 
-
+            Finally
+            If Not condbf.State = ADODB.ObjectStateEnum.adStateClosed Then condbf.Close()
             aplicacion.Application.Quit()
-            aplicacion = Nothing
             releaseObject(aplicacion)
+            aplicacion = Nothing
             releaseObject(libro)
             releaseObject(hoja)
             Cursor = Cursors.Default
+            End Try
         Else
             ' OTRO CASO ARCHIVO NO EXISTE
             MessageBox.Show("Archivo no Existe", "Error", MessageBoxButtons.OK, MessageBoxIcon.Error)

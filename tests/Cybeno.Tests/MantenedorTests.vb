@@ -87,6 +87,12 @@ Public Class MantenedorTests
         CType(Parte(m, "TextBox3"), TextBox).Text = hoja
         Clic(m, "Button7")
         Assert.Equal("Archivo no Corresponde. La columna Celular contiene caracter inválido.", d.Textos.Last())
+        ' A phone written with a dash is no number either: the sheet is refused before any
+        ' assignment is replaced.
+        File.WriteAllLines(hoja, {"911111111" & vbTab & "Ventas" & vbTab & "Ana", "92-2222222" & vbTab & "Finanzas" & vbTab & "Luis"})
+        Clic(m, "Button7")
+        Assert.Equal("Archivo no Corresponde. La columna Celular contiene caracter inválido.", d.Textos.Last())
+        Assert.Equal(2, Consultar("select * from centroco").Rows.Count)
         ' The sheet leaves out 922222222, which compara.exe then adds from the loaded folio.
         File.WriteAllLines(hoja, {"911111111" & vbTab & "Ventas" & vbTab & "Ana"})
         Clic(m, "Button7")
