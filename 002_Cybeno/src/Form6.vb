@@ -48,7 +48,7 @@ Public Class Form6
             condbf.Close()
             Me.Cursor = Cursors.Default
         Catch ex As Exception
-            condbf.Close()
+            If Not condbf.State = ADODB.ObjectStateEnum.adStateClosed Then condbf.Close()
             Me.Cursor = Cursors.Default
         End Try
 
@@ -77,7 +77,7 @@ Public Class Form6
             Me.Cursor = Cursors.Default
 
         Catch ex As Exception
-            condbf.Close()
+            If Not condbf.State = ADODB.ObjectStateEnum.adStateClosed Then condbf.Close()
             Me.Cursor = Cursors.Default
             MsgBox("Error de Ejecución, Espero unos minutos y vuelva a intentarlo, de lo contrario comuniquese con su ejecutiva", MsgBoxStyle.Critical)
         End Try
@@ -284,11 +284,6 @@ Public Class Form6
                 ' doubling.
                 comdbf.CommandText = "select sum(valor) as NETO,sum(descue) as DESCTO, sum(iif(grupo='09.- Otros Servicios',0,((valor+descue)*0.19))) as IVA, sum(iif(grupo='09.- Otros Servicios',(valor+descue),((valor+descue)*1.19))) as TOTAL from " + ii.Value + " a, centroco b where a.celular = b.numero and b." & ComboBox2.Items(ComboBox2.SelectedIndex).value & "='" & ComboBox1.Text.Replace("'", "''") & "' "
             End If
-        Catch ex As Exception
-            ' The Catch does not leave the method. The total row below is still built from
-            ' whatever CommandText was set last.
-            MessageBox.Show("Error", "Error", MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
-        End Try
         comdbf.ActiveConnection = condbf
         rs = comdbf.Execute
         Dim resul As Integer
@@ -299,7 +294,7 @@ Public Class Form6
         End If
 
         DataGridView1.Rows.Add(1)
-        DataGridView1.Rows(DataGridView1.Rows.Count - 1).Cells(1).Value = "TOTAL"
+        DataGridView1.Rows(DataGridView1.Rows.Count - 1).Cells(1 - resul).Value = "TOTAL"
 
         DataGridView1.Rows(DataGridView1.Rows.Count - 1).Cells(5 - resul).Value = rs.Fields("NETO").Value
         DataGridView1.Rows(DataGridView1.Rows.Count - 1).Cells(6 - resul).Value = rs.Fields("DESCTO").Value
@@ -325,6 +320,11 @@ Public Class Form6
         For Each column As Object In DataGridView1.Columns
             column.SortMode = DataGridViewColumnSortMode.NotSortable
         Next
+        Catch ex As Exception
+            ' An error in any query or field read ends the handler here, with no total row, and
+            ' the connection is closed below.
+            MessageBox.Show("Error", "Error", MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
+        End Try
 
         condbf.Close()
         Me.Cursor = Cursors.Default
@@ -428,9 +428,7 @@ Public Class Form6
         ' Imprimir encabezado
         e.Graphics.DrawString("RESUMEN DE CONSUMO - CONSULTAS ESPECIFICAS", font_titulo, Brushes.Black, 40, 40)
         e.Graphics.DrawString("Fecha Reporte", font, Brushes.Black, 40, 60)
-        ' Keeps the first 10 characters of the date-time text. That is the whole date only when
-        ' the current culture's short date is 10 characters wide, such as dd-MM-yyyy.
-        e.Graphics.DrawString(": " & DateTime.Today.ToString.Substring(0, 10), font, Brushes.Black, 150, 60)
+        e.Graphics.DrawString(": " & DateTime.Today.ToShortDateString, font, Brushes.Black, 150, 60)
         e.Graphics.DrawString("Cliente", font, Brushes.Black, 40, 80)
         e.Graphics.DrawString(": " & nombre_empresa.ToString, font, Brushes.Black, 150, 80)
         e.Graphics.DrawString("Rut", font, Brushes.Black, 40, 100)
@@ -459,22 +457,23 @@ Public Class Form6
         ' At most 34 counted lines per page, each 20 units tall, starting at y 180. reglon carries
         ' the next grid row across PrintPage calls.
         While counter < 34 And reglon < conteofilas2
-            ' Columns 0 to 8 follow the nine-column filtered grid: 1 is LINEA, 2 GRUPO, 3 ITEM, 4
-            ' units and 5 to 8 the amounts. Column 0 has no case and is never printed.
-            While (intColumnIndex < 9)
+            ' Cases 0 to 8 follow the nine-column filtered grid: 1 is LINEA, 2 GRUPO, 3 ITEM, 4
+            ' units and 5 to 8 the amounts; its column 0 has no case and is never printed. The
+            ' eight-column Todos grid has no LINEA, so its columns take the cases one later and its
+            ' column 0, the chosen field, heads the groups.
+            While (intColumnIndex < DataGridView1.ColumnCount)
                 Dim colwidth As Integer
 
-                Select Case intColumnIndex
+                Select Case intColumnIndex + 9 - DataGridView1.ColumnCount
                     Case 1
                         ' Column 1 is the group key. Whenever it differs from the previous row,
                         ' the pending subtotal is closed and the new value is printed as a heading
                         ' on its own line. Rows must stay in query order for this to group
                         ' correctly.
                         If Not (centrocosto = DataGridView1.Item(intColumnIndex, reglon).Value.ToString) Then
-                            ' A Sub Total line appears only when the accumulated net is above
-                            ' zero. Otherwise no line is drawn and the four running totals are not
-                            ' reset, so they carry into the next group.
-                            If tot_neto > 0 Then
+                            ' A Sub Total line closes every group but the first, whatever its
+                            ' net, and resets the four running totals.
+                            If reglon > 0 Then
                                 e.Graphics.DrawString("Sub Total", font_col_tot, Brushes.Black, 45, yPos)
                                 e.Graphics.DrawString(Format(Math.Round(tot_neto), "##,##0"), font_col_tot, Brushes.Black, 620, yPos, sf)
                                 e.Graphics.DrawString(Format(Math.Round(tot_descuento), "##,##0"), font_col_tot, Brushes.Black, 680, yPos, sf)
@@ -579,20 +578,21 @@ Public Class Form6
         e.Graphics.DrawString("Cybeno - Cuenta Fácil ", font, Brushes.Black, 43, 970)
         e.Graphics.DrawString("Página " + pag.ToString, font, Brushes.Black, 350, 1020)
         ' conteofilas starts at the grid row count, gains one for every heading and subtotal line
-        ' drawn, and loses 34 per page. Another page follows while 34 or more remain: with 50 rows
-        ' and no extra lines, page 1 leaves 16, so page 2 is the last.
-        If conteofilas >= 34 Then
+        ' drawn, and loses 34 per page. Another page follows while grid rows remain to print: with
+        ' 50 rows and no extra lines, page 1 prints 34, so page 2 is the last.
+        If reglon < conteofilas2 Then
             e.HasMorePages = True
             conteofilas = conteofilas - 34
         Else
             e.HasMorePages = False
-            ' The last page rewinds reglon and conteofilas so the same document can be previewed
-            ' and then printed again. Callers still reset pag and the row counts beforehand.
+            ' The last page rewinds reglon, conteofilas and pag so the same document can be
+            ' previewed and then printed again, also from the preview's own print button.
             reglon = 0
+            pag = 0
             intColumnIndex = 0
             conteofilas = conteofilas2
         End If
-
+        font.Dispose() : font_titulo.Dispose() : font_col.Dispose() : font_col_tot.Dispose() : sf.Dispose()
 
     End Sub
 
@@ -680,7 +680,7 @@ Public Class Form6
             Dim rnd As New Random
             Dim pinos As Integer = rnd.Next(1000000, 10000000)
             SaveFileDialog1.DefaultExt = "xls"
-            SaveFileDialog1.Filter = "Archivos de Microsoft Excel |(*.xls)"
+            SaveFileDialog1.Filter = "Archivos de Microsoft Excel (*.xls)|*.xls"
             ' Day and month are zero-padded so the name reads dd-MM-yyyy: day 5 and month 3 give
             ' "05-03-".
             If DateTime.Today.Day < 10 Then
@@ -696,6 +696,7 @@ Public Class Form6
             ano = DateTime.Today.Year.ToString
             back = dia & "-" & mes & "-" & ano
             SaveFileDialog1.FileName = "Resumen_" + ComboBox2.Text + "_" + ComboBox1.Text + "_" & back & ".xls"
+            Try
             If SaveFileDialog1.ShowDialog() = Windows.Forms.DialogResult.OK Then
                 If Not SaveFileDialog1.FileName = "" Then
                     Cursor.Current = Cursors.WaitCursor
@@ -741,20 +742,22 @@ Public Class Form6
                         Next
                     End If
 
-                    xlHoja.SaveAs(SaveFileDialog1.FileName.ToString)
+                    xlHoja.SaveAs(SaveFileDialog1.FileName.ToString, Microsoft.Office.Interop.Excel.XlFileFormat.xlExcel8)
                     MessageBox.Show("Archivo Guardado", "Aviso", MessageBoxButtons.OK, MessageBoxIcon.Information)
                 Else
                     MessageBox.Show("Debe Elegir Archivo", "Error", MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
                 End If
             End If
+            Finally
             ' Workbook and application are closed before their COM references are released, so the
-            ' Excel process can end.
+            ' Excel process can end, also when writing or saving failed.
             xlLibro.Close()
             xlApp.Quit()
             releaseObject(xlApp)
             releaseObject(xlLibro)
             releaseObject(xlHoja)
             Me.Cursor = Cursors.Default
+            End Try
         End If
 
 

@@ -83,7 +83,8 @@ Namespace Microsoft.Office.Interop.Excel
             End Get
         End Property
 
-        Public Sub SaveAs(ByVal Filename As String)
+        ''' <summary>Any FileFormat, such as xlExcel8, gives the same tab-separated text.</summary>
+        Public Sub SaveAs(ByVal Filename As String, Optional ByVal FileFormat As Object = Nothing)
             Dim rows As Integer = 0
             Dim cols As Integer = 0
             For Each key As String In Values.Keys
@@ -104,6 +105,10 @@ Namespace Microsoft.Office.Interop.Excel
             End Using
         End Sub
     End Class
+
+    Public Enum XlFileFormat
+        xlExcel8 = 56
+    End Enum
 
     ''' <summary>All the cells (row 0) or one cell of a sheet; Cells(r, c) = value sets a cell.</summary>
     Public Class Range

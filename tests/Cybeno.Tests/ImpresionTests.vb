@@ -51,9 +51,12 @@ Public Class ImpresionTests
         Elegir(f6, "ComboBox1", "Ventas")
         ' Each of the 40 lines is a group with its heading and the subtotal of the one before.
         Vista(f6, "VistaPreliminarToolStripMenuItem")
+        ' Todos: one line a centre, group and item, with no LINEA column.
+        Elegir(f6, "ComboBox1", "Todos")
+        Vista(f6, "VistaPreliminarToolStripMenuItem")
         Clic(ini, "Button5")
         Dim comp As Form = Forma("Comparativo")
         Vista(comp, "VistaPreliminarToolStripMenuItem")
-        Assert.Equal({5, 1}, d.Paginas)
+        Assert.Equal({5, 1, 1}, d.Paginas)
     End Sub
 End Class

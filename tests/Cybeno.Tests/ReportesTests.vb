@@ -68,5 +68,10 @@ Public Class ReportesTests
         Dim comp As Form = Forma("Comparativo")
         Elegir(comp, "ComboBox1", "Grupo")
         Assert.Contains("01.- Cargo Fijo", String.Join(";", Celdas(comp)))
+        ' An invoice table with no rows: each choice says so and leaves the connection closed.
+        Consultar("delete from 123")
+        Elegir(f6, "ComboBox1", "Todos")
+        Elegir(f6, "ComboBox1", "Finanzas")
+        Assert.Equal({"Error", "Error"}, d.Textos)
     End Sub
 End Class
