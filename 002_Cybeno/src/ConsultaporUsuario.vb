@@ -253,12 +253,12 @@ Public Class ConsultaporUsuario
     Private Sub ImprimirToolStripButton_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ImprimirToolStripButton.Click
         pag = 0
         Try
+            conteofilas = DataGridView1.RowCount
+            conteofilas2 = conteofilas
             PrintDialog1.Document = PrintDocument1
             If PrintDialog1.ShowDialog() = Windows.Forms.DialogResult.OK Then
                 PrintDocument1.Print()
             End If
-            conteofilas = DataGridView1.RowCount
-            conteofilas2 = conteofilas
         Catch ex As Exception
             MsgBox("Se produjo un error al intentar cargar el documento para la Impresión. " _
                 & "Asegúrese de que usted tiene actualmente acceso a una impresora. Una impresora debe estar conectada " _
@@ -290,7 +290,7 @@ Public Class ConsultaporUsuario
         Dim ancho As Integer
         e.Graphics.DrawString("RESUMEN DE CONSUMO", fuente2, System.Drawing.Brushes.Black, 40, 40)
         e.Graphics.DrawString("Fecha Reporte", fuente, System.Drawing.Brushes.Black, 40, 60)
-        e.Graphics.DrawString(": " + Date.Today.ToString.Substring(0, 10), fuente, System.Drawing.Brushes.Black, 150, 60)
+        e.Graphics.DrawString(": " + Date.Today.ToShortDateString, fuente, System.Drawing.Brushes.Black, 150, 60)
         e.Graphics.DrawString("Cliente", fuente, System.Drawing.Brushes.Black, 40, 80)
         e.Graphics.DrawString(": " + inicial.Label2.Text, fuente, System.Drawing.Brushes.Black, 150, 80)
         e.Graphics.DrawString("Código Cliente", fuente, System.Drawing.Brushes.Black, 40, 100)
@@ -394,7 +394,7 @@ Public Class ConsultaporUsuario
         e.Graphics.DrawLine(Pens.Black, 43, 950, 800, 950)
         e.Graphics.DrawString("Cybeno - Cuenta Fácil ", fuente, System.Drawing.Brushes.Black, 43, 970)
         e.Graphics.DrawString("Página " + pag.ToString, fuente, System.Drawing.Brushes.Black, 350, 1020)
-        If conteofilas >= 34 Then
+        If fila < conteofilas2 Then
             e.HasMorePages = True
             conteofilas -= 34
             filaimpresa = fila
@@ -404,7 +404,9 @@ Public Class ConsultaporUsuario
             columna = 0
             conteofilas = conteofilas2
             filaimpresa = 0
+            pag = 0
         End If
+        fuente.Dispose() : fuente2.Dispose() : fuente3.Dispose() : fuente4.Dispose() : TextoDerecho.Dispose()
 
     End Sub
 
@@ -591,9 +593,10 @@ Public Class ConsultaporUsuario
         Dim r1 As New Random
 
         SaveFileDialog1.DefaultExt = "xls"
-        SaveFileDialog1.Filter = "Archivos de Microsoft Excel |(*.xls)"
+        SaveFileDialog1.Filter = "Archivos de Microsoft Excel (*.xls)|*.xls"
         SaveFileDialog1.FileName = "Resumen_" + Label_celular.Text + ".xls"
 
+        Try
         If SaveFileDialog1.ShowDialog() = Windows.Forms.DialogResult.OK Then
 
             If SaveFileDialog1.FileName <> "" Then
@@ -631,7 +634,7 @@ Public Class ConsultaporUsuario
                     Next j
                 Next
 
-                xlHoja1.SaveAs(SaveFileDialog1.FileName.ToString)
+                xlHoja1.SaveAs(SaveFileDialog1.FileName.ToString, Microsoft.Office.Interop.Excel.XlFileFormat.xlExcel8)
                 Me.Cursor = Cursors.Default
                 MessageBox.Show("Archivo Guardado", "Aviso", MessageBoxButtons.OK, MessageBoxIcon.Information)
 
@@ -640,6 +643,7 @@ Public Class ConsultaporUsuario
             End If
         End If
 
+        Finally
         xlLibro.Close()
         xlApp.Quit()
 
@@ -647,6 +651,7 @@ Public Class ConsultaporUsuario
         releaseObject(xlLibro)
         releaseObject(xlHoja1)
         Me.Cursor = Cursors.Default
+        End Try
     End Sub
 
     Private Sub releaseObject(ByVal obj As Object)
@@ -695,13 +700,14 @@ Public Class ConsultaporUsuario
 
             condbf.Close()
         Catch ex As Exception
-            condbf.Close()
+            If Not condbf.State = ADODB.ObjectStateEnum.adStateClosed Then condbf.Close()
+            ' Two tries more, five seconds apart, each after its message; then the list stays empty.
             If aparece < 2 Then
                 MsgBox("Favor espere unos minutos, la información está en proceso", MsgBoxStyle.OkOnly, "")
                 aparece += 1
+                Threading.Thread.Sleep(5000)
+                llenar_usuarios()
             End If
-            Threading.Thread.Sleep(5000)
-            llenar_usuarios()
         End Try
         Return 0
     End Function

@@ -21,6 +21,7 @@ Public Class imprimetodo
         ' ii.Value and centroco must both be there.
         condbf.ConnectionString = "DefaultDir=" & ruta & ";Driver={Microsoft dBASE Driver (*.dbf)};SourceType=DBF;SourceDB=" & ruta
         condbf.Open()
+        Try
 
         ' The query runs again on every click because rendering leaves rs at EOF, and a second
         ' preview from the old recordset would have no rows.
@@ -42,8 +43,18 @@ Public Class imprimetodo
             MsgBox("Se produjo un error al intentar cargar el documento para la vista preliminar. Asegúrese de que usted tiene actualmente acceso a una impresora. Una impresora debe estar conectada y accesible para la vista preliminar para trabajar.", MsgBoxStyle.OkOnly, Me.Text)
         End Try
 
+        Finally
         condbf.Close()
+        End Try
 
+    End Sub
+
+    ''' <summary>
+    ''' A print started again on the same recordset, as the preview's own print button does,
+    ''' begins at its first row.
+    ''' </summary>
+    Private Sub PrintDocument1_BeginPrint(ByVal sender As Object, ByVal e As System.Drawing.Printing.PrintEventArgs) Handles PrintDocument1.BeginPrint
+        rs.MoveFirst()
     End Sub
 
     ''' <summary>
@@ -53,6 +64,8 @@ Public Class imprimetodo
     ''' </summary>
     Private Sub pdoc_PrintPage(ByVal sender As System.Object, ByVal e As System.Drawing.Printing.PrintPageEventArgs) Handles PrintDocument1.PrintPage
         Cursor.Current = Cursors.WaitCursor
+        ' With no row, as when no phone of the month is in centroco, the page stays blank.
+        If rs.EOF Then Exit Sub
 
         Dim contador As Integer
         Dim contador2 As Integer
@@ -66,7 +79,9 @@ Public Class imprimetodo
         Dim PaperWidth As Integer = pagesettings.PaperSize.Width - pagesettings.Margins.Left - pagesettings.Margins.Right
         Dim PaperLeft As Integer = pagesettings.Margins.Left
         Dim PaperTop As Integer = pagesettings.Margins.Top
-        Dim totales() As Integer
+        ' Kept from page to page while one line runs on to the next page.
+        Static totales() As Integer
+        Static sigue As Boolean
 
         pagesettings = Nothing
 
@@ -78,7 +93,7 @@ Public Class imprimetodo
 
         e.Graphics.DrawString("RESUMEN DE CONSUMO", negrita, Brushes.Black, 40, 40)
         e.Graphics.DrawString("Fecha Reporte", tituloFont, Brushes.Black, 40, 60)
-        e.Graphics.DrawString(": " + Date.Today.ToString.Substring(0, 10), tituloFont, Brushes.Black, 150, 60)
+        e.Graphics.DrawString(": " + Date.Today.ToShortDateString, tituloFont, Brushes.Black, 150, 60)
         e.Graphics.DrawString("Cliente", tituloFont, Brushes.Black, 40, 80)
         e.Graphics.DrawString(": " + inicial.Label2.Text, tituloFont, Brushes.Black, 150, 80)
         e.Graphics.DrawString("Código Cliente", tituloFont, Brushes.Black, 40, 100)
@@ -108,15 +123,15 @@ Public Class imprimetodo
         e.Graphics.DrawString("IVA", negrita2, Brushes.Black, 740, YPosicion - 40, Formato_columnas)
         e.Graphics.DrawString("TOTAL", negrita2, Brushes.Black, 800, YPosicion - 40, Formato_columnas)
 
-        totales = New Integer(3) {}
+        If Not sigue Then totales = New Integer(3) {}
         ' This is reset on every page so the first group heading always prints, even when the page
         ' continues the previous page's group.
         ggg = " "
         grupos = rs.Fields.Item("celular").Value.ToString
 
         ' grupos holds the line being printed. The loop ends when the current row belongs to
-        ' another line.
-        Do While grupos = rs.Fields.Item("celular").Value.ToString
+        ' another line, or when the page is full.
+        Do While grupos = rs.Fields.Item("celular").Value.ToString And YPosicion < 940
             ' The eight cases draw the columns of one row from left to right. contador2 must go
             ' back to 0 before the next row.
             Do While contador2 < 8
@@ -187,6 +202,11 @@ Public Class imprimetodo
 
         Loop
 
+        ' A line that goes on past a full page gets its TOTAL on the page where it ends.
+        sigue = Not rs.EOF AndAlso grupos = rs.Fields.Item("celular").Value.ToString
+        If sigue Then
+            e.HasMorePages = True
+        Else
         'YPosicion is the vertical position of each successive item. It needs to increment as we go.
         YPosicion = YPosicion + 20
         e.Graphics.DrawString("TOTAL", negrita2, Brushes.Black, 45, YPosicion)
@@ -206,6 +226,8 @@ Public Class imprimetodo
         Else
             e.HasMorePages = False
         End If
+        End If
+        tituloFont.Dispose() : negrita.Dispose() : bodyFont.Dispose() : negrita2.Dispose() : Formato_columnas.Dispose()
 
         Cursor = Cursors.Default
 
@@ -228,6 +250,7 @@ Public Class imprimetodo
         ruta = Application.StartupPath.ToString
         condbf.ConnectionString = "DefaultDir=" & ruta & ";Driver={Microsoft dBASE Driver (*.dbf)};SourceType=DBF;SourceDB=" & ruta
         condbf.Open()
+        Try
 
         ii = inicial.ComboBox1.Items.Item(inicial.ComboBox1.SelectedIndex)
         comdbf.CommandText = "select b.usuario, b.nombre, CELULAR, GRUPO, ITEM , concepto,sum(durac) as [UNIDADES UTILIZADAS],sum(valor) as NETO,sum(descue) as DESCTO, sum((valor+descue)*0.19) as IVA, sum((valor+descue)*1.19) as TOTAL from " + ii.Value + " a, centroco b where a.celular=b.numero group by b.usuario, b.nombre, celular, grupo, item, concepto"
@@ -241,7 +264,9 @@ Public Class imprimetodo
             PrintDocument1.Print()
         End If
 
+        Finally
         condbf.Close()
+        End Try
 
     End Sub
 End Class

@@ -253,6 +253,10 @@ Namespace ADODB
             _pos += 1
         End Sub
 
+        Public Sub MoveFirst()
+            _pos = 0
+        End Sub
+
         Public Sub Close()
         End Sub
 

@@ -30,16 +30,36 @@ Public Class ImpresionTests
         Assert.Equal({1, 2}, d.Paginas)
     End Sub
 
+    ''' <summary>
+    ''' The pages that a print sends, caught before the printer: the print that the report's button
+    ''' starts or, with no button, the one that the preview's own print button starts.
+    ''' </summary>
+    Private Function Imprimir(ByVal reporte As Form, ByVal boton As String) As Integer
+        Dim doc As Printing.PrintDocument = Parte(reporte, "PrintDocument1")
+        Dim hojas As New Printing.PreviewPrintController
+        doc.PrintController = hojas
+        If boton Is Nothing Then doc.Print() Else Clic(reporte, boton)
+        Return hojas.GetPreviewPageInfo().Length
+    End Function
+
     <Fact>
     Public Sub ConsultaPorUsuarioEImprimirTodos()
         Clic(Preparar(d, Lineas(3, 1, 40)), "Button3")
         Dim cu As Form = Forma("ConsultaporUsuario")
         Elegir(cu, "ComboBox1", "")
+        ' Imprimir Resumen from its button with no preview before: 40 concepts and the total.
+        Assert.Equal(2, Imprimir(cu, "ImprimirToolStripButton"))
         Vista(cu, "VistaPreliminarToolStripMenuItem")
-        ' Imprimir Todos gives each of the three phone lines a page of its own.
+        ' Imprimir Todos: each of the three phone lines runs on to a second page, and the
+        ' preview's print button prints them all again.
         Clic(cu, "ImprimirTodosToolStripMenuItem")
-        Vista(Forma("imprimetodo"), "Button1")
-        Assert.Equal({2, 3}, d.Paginas)
+        Dim todo As Form = Forma("imprimetodo")
+        Vista(todo, "Button1")
+        Assert.Equal(6, Imprimir(todo, Nothing))
+        ' With no phone of the month in centroco the preview has one blank page.
+        Consultar("delete from centroco")
+        Vista(todo, "Button1")
+        Assert.Equal({2, 6, 1}, d.Paginas)
     End Sub
 
     <Fact>

@@ -57,6 +57,18 @@ Public Class ReportesTests
     End Sub
 
     <Fact>
+    Public Sub ConsultaPorUsuarioConCentrocoIlegibleAbreTrasDosAvisos()
+        Dim ini As Form = Cargar(d, Linea(123, 130512, 911111111, "01.- Cargo Fijo", "Plan fijo", 10000))
+        ' A centroco.dbf still being written: nothing in it yet.
+        File.WriteAllText(Path.Combine(Carpeta, "centroco.dbf"), "")
+        Elegir(ini, "ComboBox1", "18/05/12")
+        Elegir(ini, "ComboBox2", "4455")
+        Clic(ini, "Button3")
+        Assert.Equal(Enumerable.Repeat("Favor espere unos minutos, la información está en proceso", 2), d.Textos)
+        Assert.Empty(CType(Parte(Forma("ConsultaporUsuario"), "ComboBox1"), ComboBox).Items)
+    End Sub
+
+    <Fact>
     Public Sub ConsultasEspecificasYComparativo()
         Dim ini As Form = Preparar(d)
         Clic(ini, "Button4")
