@@ -16,6 +16,7 @@ Public Class Form7
         ' The dBASE driver reads each table as a .dbf file in the application's startup folder.
         condbf.ConnectionString = "DefaultDir=" + ruta + ";Driver={Microsoft dBASE Driver (*.dbf)};SourceType=DBF;SourceDB=" + ruta
         condbf.Open()
+        Try
 
         ' The table name comes from the item selected in inicial.ComboBox1, and its Value is
         ' concatenated into the FROM clause. A SelectedIndex of -1 makes Items throw.
@@ -39,10 +40,9 @@ Public Class Form7
         DataGridView1.DataSource = dt
 
         ii = inicial.ComboBox1.Items(inicial.ComboBox1.SelectedIndex)
-        ' Unlike the grouped query, this one joins centroco on CELULAR = numero. Lines with no
-        ' matching number drop out of the total, and a number matching several centroco rows is
-        ' counted once per match.
-        comdbf.CommandText = "select sum(a.valor) as NETO, sum(a.descue) as DESCTO,sum(iif(grupo='09.- Otros Servicios',0,iif(grupo='04.- Servicios Adicionales Exento',0,((a.valor+a.descue)*0.19)))) as IVA, sum(iif(grupo='09.- Otros Servicios',(a.valor+a.descue),iif(grupo='04.- Servicios Adicionales Exento',(a.valor+a.descue),((a.valor+a.descue)*1.19)))) as TOTAL  from " & ii.Value & " a, centroco b where a.CELULAR = b.numero "
+        ' Like the grouped query, the total reads every line of the folio, so it is the sum of the
+        ' rows above whatever centroco holds.
+        comdbf.CommandText = "select sum(a.valor) as NETO, sum(a.descue) as DESCTO,sum(iif(grupo='09.- Otros Servicios',0,iif(grupo='04.- Servicios Adicionales Exento',0,((a.valor+a.descue)*0.19)))) as IVA, sum(iif(grupo='09.- Otros Servicios',(a.valor+a.descue),iif(grupo='04.- Servicios Adicionales Exento',(a.valor+a.descue),((a.valor+a.descue)*1.19)))) as TOTAL  from " & ii.Value & " a "
         comdbf.ActiveConnection = condbf
         rs = comdbf.Execute
         ' Cells 3 to 6 follow the NETO, DESCTO, IVA, TOTAL order of the grouped query's select
@@ -58,7 +58,9 @@ Public Class Form7
 
         ' The grid keeps its DataTable after the connection closes, because Fill copied the
         ' recordset into the DataSet.
+        Finally
         condbf.Close()
+        End Try
 
         Me.Cursor = Cursors.Default
     End Sub
@@ -160,7 +162,7 @@ Public Class Form7
         Dim aleatorio As New Random
 
         SaveFileDialog1.DefaultExt = "xls"
-        SaveFileDialog1.Filter = "Archivos de Microsoft Excel |(*.xls)"
+        SaveFileDialog1.Filter = "Archivos de Microsoft Excel (*.xls)|*.xls"
 
         Dim fecha As String
         Dim mes As String
@@ -174,6 +176,7 @@ Public Class Form7
         fecha = fecha + "-" + mes + "-" + año
 
         SaveFileDialog1.FileName = "AperturaPorConceptos_" & fecha & ".xls"
+        Try
         If SaveFileDialog1.ShowDialog() = DialogResult.OK Then
             If SaveFileDialog1.FileName <> "" Then
                 Cursor.Current = Cursors.WaitCursor
@@ -203,15 +206,16 @@ Public Class Form7
                     Next
                 Next
 
-                hoja.SaveAs(SaveFileDialog1.FileName.ToString)
+                hoja.SaveAs(SaveFileDialog1.FileName.ToString, Excel.XlFileFormat.xlExcel8)
                 MessageBox.Show("Archivo Guardado", "Aviso", Windows.Forms.MessageBoxButtons.OK, Windows.Forms.MessageBoxIcon.Information)
             Else
                 MessageBox.Show("Debe Elegir Archivo", "Error", MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
             End If
         End If
 
-        ' The workbook and Excel are closed even when the dialog is cancelled. Each COM object is
-        ' then released so the Excel process can exit.
+        ' The workbook and Excel are closed even when the dialog is cancelled or saving failed. Each
+        ' COM object is then released so the Excel process can exit.
+        Finally
         libro.Close()
         appxls.Quit()
 
@@ -220,6 +224,7 @@ Public Class Form7
         releaseObject(hoja)
 
         Me.Cursor = Cursors.Default
+        End Try
     End Sub
 
     Private Sub releaseObject(ByVal obj As Object)
@@ -261,7 +266,7 @@ Public Class Form7
 
         e.Graphics.DrawString("RESUMEN DE CONSUMO GENERAL- APERTURA POR CONCEPTOS", fuente1, Brushes.Black, 40, 40)
         e.Graphics.DrawString("Fecha Reporte", fuente, Brushes.Black, 40, 60)
-        e.Graphics.DrawString(": " & DateTime.Today.ToString.Substring(0, 10), fuente, Brushes.Black, 150, 60)
+        e.Graphics.DrawString(": " & DateTime.Today.ToShortDateString, fuente, Brushes.Black, 150, 60)
         e.Graphics.DrawString("Cliente", fuente, Brushes.Black, 40, 80)
         e.Graphics.DrawString(": " & ConsumoGeneral.Label2.Text, fuente, Brushes.Black, 150, 80)
         e.Graphics.DrawString("Rut", fuente, Brushes.Black, 40, 100)
@@ -365,20 +370,22 @@ Public Class Form7
         e.Graphics.DrawString("Cybeno - Cuenta Fácil ", fuente, Brushes.Black, 43, 1020)
         e.Graphics.DrawString("Página " & pag.ToString, fuente, Brushes.Black, 350, 1020)
 
-        ' count falls by one for each group header drawn on this page, so 34 + count is the number
-        ' of data rows that fitted, and that many are taken off conteofilas. With 4 headers,
-        ' another page is requested when 30 or more rows remained at the page start.
-        If conteofilas >= (34 + count) Then
+        ' count falls by one for each group header drawn on this page, so 34 + count is about the
+        ' number of data rows that fitted, and that many are taken off conteofilas. Another page
+        ' is requested while grid rows remain to print.
+        If reglon < conteofilas2 Then
             e.HasMorePages = True
             conteofilas = conteofilas - (34 + count)
         Else
             e.HasMorePages = False
-            ' Resetting reglon and conteofilas lets a later preview or print start again from the
-            ' first row instead of past the end.
+            ' Resetting reglon, conteofilas and pag lets a later preview or print, also from the
+            ' preview's own print button, start again from the first row on page 1.
             reglon = 0
             x = 0
             conteofilas = conteofilas2
+            pag = 0
         End If
+        fuente.Dispose() : fuente1.Dispose() : fuente2.Dispose() : fuente3.Dispose() : sf.Dispose()
     End Sub
 
 End Class

@@ -23,9 +23,12 @@ Public Class ReportesTests
         Assert.StartsWith("911111111|Ana|Ventas|15360|-1190|", Celdas(top)(0))
         Clic(top, "VerTodosToolStripMenuItem")
         Assert.Equal("|TOTAL||23360|-1190|3488.4|25658.4", Celdas(top).Last())
+        ' A phone with no centre still counts in the total of the concepts.
+        Consultar("delete from centroco where numero = 922222222")
         Clic(cg, "Button2")
         Dim f7 As Form = Forma("Form7")
         Assert.Contains("02.- Trafico|02. Item|Llamadas|360|0|68.4|428.4", Celdas(f7))
+        Assert.EndsWith("|23360|-1000|3298.4|25658.4", Celdas(f7).Last())
         Dim g As DataGridView = Parte(f7, "DataGridView1")
         Dim fila As Integer = Celdas(f7).ToList().FindIndex(Function(c) c.StartsWith("01.- Cargo Fijo"))
         DobleClic(g, 2, fila)
