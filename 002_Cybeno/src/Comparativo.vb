@@ -404,9 +404,7 @@ Public Class Comparativo
         End If
 
         e.Graphics.DrawString("Fecha Reporte", printFont, System.Drawing.Brushes.Black, 40, 60)
-        ' Keeps the first 10 characters of the culture's date-time string, so "05/03/2012 0:00:00"
-        ' gives "05/03/2012".
-        e.Graphics.DrawString(": " & DateTime.Today.ToString.Substring(0, 10), printFont, System.Drawing.Brushes.Black, 150, 60)
+        e.Graphics.DrawString(": " & DateTime.Today.ToShortDateString, printFont, System.Drawing.Brushes.Black, 150, 60)
 
         e.Graphics.DrawString("Cliente", printFont, System.Drawing.Brushes.Black, 40, 80)
         e.Graphics.DrawString(": " & nombre_empresa.ToString, printFont, System.Drawing.Brushes.Black, 150, 80)
@@ -484,20 +482,23 @@ Public Class Comparativo
         e.Graphics.DrawString("Página " + pag.ToString(), printFont, System.Drawing.Brushes.Black, 350, 1020)
         ' conteofilas holds the lines still to print. For example, 30 rows in one group give 30 +
         ' 1 header = 31, which is below 34, so there is one page. 40 rows in one group give 41, so
-        ' a second page follows with 7 lines left.
-        If conteofilas >= 34 Then
+        ' a second page follows with 7 lines left. Another page follows only while grid rows remain.
+        If reglon < conteofilas2 Then
             e.HasMorePages = True
             conteofilas = conteofilas - 34
         Else
             e.HasMorePages = False
-            ' Resetting the row pointer, the count and the last group lets a later preview or
-            ' print start again from the first row. Without this, a Print after a full preview
-            ' would begin past the end.
+            ' Resetting the row pointer, the count, the last group and the page number lets a later
+            ' preview or print, also from the preview's own print button, start again from the
+            ' first row on page 1. Without this, a Print after a full preview would begin past
+            ' the end.
             reglon = 0
             columnaprint = 0
             conteofilas = conteofilas2
             grupo = " "
+            pag = 0
         End If
+        printFont.Dispose() : printFont2.Dispose() : printFont3.Dispose() : printFont4.Dispose() : centrar.Dispose()
 
     End Sub
 
@@ -544,6 +545,7 @@ Public Class Comparativo
                 fecha_archivo = dia & "-" & renglon & "-" & FinalUcase
 
                 SaveFileDialog1.FileName = "CuadroComparativo_" & name_tipo & "_" & fecha_archivo & ".xls"
+                Try
                 If SaveFileDialog1.ShowDialog() = DialogResult.OK Then
                     If SaveFileDialog1.FileName <> "" Then
                         Cursor.Current = Cursors.WaitCursor
@@ -576,14 +578,15 @@ Public Class Comparativo
 
                         Next
                         ' Guardamos el libro y lo cerramos
-                        xlWs.SaveAs(SaveFileDialog1.FileName.ToString)
+                        xlWs.SaveAs(SaveFileDialog1.FileName.ToString, Excel.XlFileFormat.xlExcel8)
                         MessageBox.Show("Archivo Guardado", "Aviso", MessageBoxButtons.OK, MessageBoxIcon.Information)
                     Else
                         MessageBox.Show("Debe Elegir Archivo", "Error", MessageBoxButtons.OK, MessageBoxIcon.Warning)
                     End If
                 End If
                 ' This runs whether or not a file was saved, so Excel is also closed after a
-                ' cancelled dialog.
+                ' cancelled dialog or a failed save.
+                Finally
                 xlWb.Close()
                 xlAp.Quit()
 
@@ -591,6 +594,7 @@ Public Class Comparativo
                 releaseObject(xlWb)
                 releaseObject(xlWs)
                 Me.Cursor = Cursors.Default
+                End Try
 
         End If
     End Sub

@@ -23,12 +23,13 @@ Public Class FacturacionTop
     Dim nombre As Integer
 
     Private Sub Form5_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
-        Dim s12, s23, s34, s45 As Integer
+        Dim s12, s23, s34, s45 As Double
         ruta = Application.StartupPath.ToString
         ' The dBASE driver reads .dbf files from the startup folder, so a table name is a file
         ' name there.
         condbf.ConnectionString = "DefaultDir=" + ruta + ";Driver={Microsoft dBASE Driver (*.dbf)};SourceType=DBF;SourceDB=" + ruta
         condbf.Open()
+        Try
 
         ' SelectedIndex must not be -1, or Items throws. ii.Value is used as the table name in the
         ' query.
@@ -58,9 +59,8 @@ Public Class FacturacionTop
 
         DataGridView1.DataSource = dataTable
 
-        ' The sums are Integer, so each late-bound add is rounded back with banker's rounding
-        ' before the next row. For example, 10.6 + 10.6 gives 11 then 22, not 21. A total above
-        ' 2,147,483,647 throws OverflowException.
+        ' The sums are Double, so the fractions of the rows, such as the 19% IVA, add up without
+        ' rounding.
         For r As Integer = 0 To DataGridView1.RowCount - 2
             ' Any column index above 5 adds into s45. The query returns exactly 7 columns, so that
             ' is only column 6.
@@ -91,8 +91,10 @@ Public Class FacturacionTop
         DataGridView1.Rows.Item(DataGridView1.Rows.Count - 1).Cells(5).Style.Font = New Drawing.Font("Microsoft Sans Serif", 8, Drawing.FontStyle.Bold)
         DataGridView1.Rows.Item(DataGridView1.Rows.Count - 1).Cells(6).Style.Font = New Drawing.Font("Microsoft Sans Serif", 8, Drawing.FontStyle.Bold)
 
-        ' The connection is closed so the next view can call Open on it again.
+        ' The connection is closed so the next view can call Open on it again, also after an error.
+        Finally
         condbf.Close()
+        End Try
         Me.Cursor = Cursors.Default
     End Sub
 
@@ -133,6 +135,7 @@ Public Class FacturacionTop
         ruta = Application.StartupPath.ToString
         condbf.ConnectionString = "DefaultDir=" + ruta + ";Driver={Microsoft dBASE Driver (*.dbf)};SourceType=DBF;SourceDB=" + ruta
         condbf.Open()
+        Try
 
         ii = inicial.ComboBox1.Items(inicial.ComboBox1.SelectedIndex)
 
@@ -159,8 +162,7 @@ Public Class FacturacionTop
         comdbf.ActiveConnection = condbf
         rs = comdbf.Execute
 
-        ' These totals are the raw query values, not the rounded Integer sums used by the top-10
-        ' view.
+        ' These totals are the raw query values, not sums of the grid rows as in the top-10 view.
         DataGridView1.Rows.Item(DataGridView1.Rows.Count - 1).Cells(1).Value = "TOTAL"
         DataGridView1.Rows.Item(DataGridView1.Rows.Count - 1).Cells(3).Value = rs.Fields("NETO").Value
         DataGridView1.Rows.Item(DataGridView1.Rows.Count - 1).Cells(4).Value = rs.Fields("DESCUENTO").Value
@@ -173,17 +175,20 @@ Public Class FacturacionTop
         DataGridView1.Rows.Item(DataGridView1.Rows.Count - 1).Cells(5).Style.Font = New Drawing.Font("Microsoft Sans Serif", 8, Drawing.FontStyle.Bold)
         DataGridView1.Rows.Item(DataGridView1.Rows.Count - 1).Cells(6).Style.Font = New Drawing.Font("Microsoft Sans Serif", 8, Drawing.FontStyle.Bold)
 
+        Finally
         condbf.Close()
+        End Try
         Me.Cursor = Cursors.Default
     End Sub
 
     Private Sub VerTOP10ToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles VerTOP10ToolStripMenuItem.Click
         Cursor.Current = Cursors.WaitCursor
         ' These sums are local, so every click starts them at 0.
-        Dim s12, s23, s34, s45 As Integer
+        Dim s12, s23, s34, s45 As Double
         ruta = Application.StartupPath.ToString
         condbf.ConnectionString = "DefaultDir=" + ruta + ";Driver={Microsoft dBASE Driver (*.dbf)};SourceType=DBF;SourceDB=" + ruta
         condbf.Open()
+        Try
 
         ii = inicial.ComboBox1.Items(inicial.ComboBox1.SelectedIndex)
 
@@ -229,7 +234,9 @@ Public Class FacturacionTop
         DataGridView1.Rows.Item(DataGridView1.Rows.Count - 1).Cells(5).Style.Font = New Drawing.Font("Microsoft Sans Serif", 8, Drawing.FontStyle.Bold)
         DataGridView1.Rows.Item(DataGridView1.Rows.Count - 1).Cells(6).Style.Font = New Drawing.Font("Microsoft Sans Serif", 8, Drawing.FontStyle.Bold)
 
+        Finally
         condbf.Close()
+        End Try
         Me.Cursor = Cursors.Default
     End Sub
 
@@ -247,7 +254,7 @@ Public Class FacturacionTop
         Dim a As New Random
 
         SaveFileDialog1.DefaultExt = "xls"
-        SaveFileDialog1.Filter = "Archivos de Microsoft Excel |(*.xls)"
+        SaveFileDialog1.Filter = "Archivos de Microsoft Excel (*.xls)|*.xls"
 
         ' Pads day and month to two digits, so day 5 becomes "05" and the name reads dd-mm-yyyy.
         If Date.Today.Day < 10 Then
@@ -272,6 +279,7 @@ Public Class FacturacionTop
             SaveFileDialog1.FileName = "FacturacionTOP_TODOS_" & fecha & ".xls"
         End If
 
+        Try
         If SaveFileDialog1.ShowDialog = Windows.Forms.DialogResult.OK Then
             If Not (SaveFileDialog1.FileName = "") Then
                 Cursor.Current = Cursors.WaitCursor
@@ -295,7 +303,7 @@ Public Class FacturacionTop
                     Next
                 Next
 
-                hoja_trabajo.SaveAs(SaveFileDialog1.FileName.ToString())
+                hoja_trabajo.SaveAs(SaveFileDialog1.FileName.ToString(), Microsoft.Office.Interop.Excel.XlFileFormat.xlExcel8)
 
                 MessageBox.Show("Archivo Guardado", "Aviso", MessageBoxButtons.OK, MessageBoxIcon.Information)
             Else
@@ -304,13 +312,15 @@ Public Class FacturacionTop
         End If
 
         ' Closing, quitting and releasing the COM objects keeps the Excel process from staying
-        ' alive after the export.
+        ' alive after the export, also when writing or saving failed.
+        Finally
         libros_trabajo.Close()
         Excel.Quit()
         releaseObject(Excel)
         releaseObject(libros_trabajo)
         releaseObject(hoja_trabajo)
         Me.Cursor = Cursors.Default
+        End Try
     End Sub
 
     Private Sub releaseObject(ByVal obj As Object)
@@ -397,9 +407,7 @@ Public Class FacturacionTop
         End If
 
         e.Graphics.DrawString("Fecha Reporte", Fuente, Brushes.Black, 40, 40 + 20)
-        ' Assumes the culture's date text is at least 10 characters with the date first. A shorter
-        ' form makes Substring throw.
-        e.Graphics.DrawString(": " & Date.Today.ToString.Substring(0, 10), Fuente, Brushes.Black, 40 + 110, 40 + 20)
+        e.Graphics.DrawString(": " & Date.Today.ToShortDateString, Fuente, Brushes.Black, 40 + 110, 40 + 20)
 
         e.Graphics.DrawString("Cliente", Fuente, Brushes.Black, 40, 40 + 40)
         ' These header values are read from the inicial and ConsumoGeneral forms at print time.
@@ -474,9 +482,9 @@ Public Class FacturacionTop
         e.Graphics.DrawString("Página " & pag.ToString, Fuente, Brushes.Black, 43 + 307, 1020)
 
         ' With 40 rows, page 1 prints rows 0 to 33 and leaves 6. Page 2 prints rows 34 to 39, then
-        ' the counters are reset. The reset lets a print started from the preview begin again at
-        ' row 0.
-        If conteofilas >= 34 Then
+        ' the counters are reset; with 34 rows there is one page. The reset lets a print started
+        ' from the preview begin again at row 0 on page 1.
+        If reglon < conteofilas2 Then
             e.HasMorePages = True
             conteofilas = conteofilas - 34
         Else
@@ -484,7 +492,9 @@ Public Class FacturacionTop
             reglon = 0
             c = 0
             conteofilas = conteofilas2
+            pag = 0
         End If
+        Fuente.Dispose() : FuenteN.Dispose() : Fuente8.Dispose() : Fuente8N.Dispose() : strFormat.Dispose()
     End Sub
 
     Private Sub ImprimirToolStripMenuItem1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ImprimirToolStripMenuItem1.Click
