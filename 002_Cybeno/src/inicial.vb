@@ -102,6 +102,7 @@ Public Class inicial
             Catch ex As Exception
                 MessageBox.Show("E003 El archivo no tiene registros de facturación válidos.", "Error", MessageBoxButtons.OK, MessageBoxIcon.Error)
                 condbf.Close()
+                System.IO.File.Delete(ruta & "\" & "base.dbf")
                 If hilo.IsAlive Then hilo.Interrupt()
                 Exit Sub
             End Try
@@ -192,6 +193,8 @@ Public Class inicial
 
                     System.IO.File.Delete(ruta & "\" & su)
                     My.Computer.FileSystem.RenameFile(ruta & "\" & "base.dbf", su)
+                Else
+                    System.IO.File.Delete(ruta & "\" & "base.dbf")
                 End If
 
             Else

@@ -29,10 +29,10 @@ Public Class InicialTests
         Cargar(d, Linea(123, 130512, 911111111, "01.- Cargo Fijo", "Plan fijo", 99999))
         Assert.Contains("La información ya existe, desea volver a cargarla", d.Textos)
         Assert.Equal(10000.0, Consultar("select valor from 123").Rows(0)(0))
+        ' The lines of the load cancelled are gone: loaded again, the folio has its one line.
         d.Respuestas.Enqueue(DialogResult.OK)
-        File.Delete(Path.Combine(Carpeta, "base.dbf"))
         Cargar(d, Linea(123, 130512, 911111111, "01.- Cargo Fijo", "Plan fijo", 99999))
-        Assert.Equal(99999.0, Consultar("select valor from 123").Rows(0)(0))
+        Assert.Equal({99999.0}, Consultar("select valor from 123").Rows.Cast(Of DataRow).Select(Function(r) r(0)))
         SinProgreso()
     End Sub
 
