@@ -76,30 +76,32 @@ Public Class Form7
     End Sub
 
     Private Sub DataGridView1_RowsAdded(ByVal sender As Object, ByVal e As System.Windows.Forms.DataGridViewRowsAddedEventArgs) Handles DataGridView1.RowsAdded
-        DataGridView1.Rows(0).Cells(0).Style.BackColor = Color.AliceBlue
-        DataGridView1.Rows(0).Cells(0).Style.ForeColor = Color.Navy
-        DataGridView1.Rows(0).Cells(1).Style.BackColor = Color.AliceBlue
-        DataGridView1.Rows(0).Cells(1).Style.ForeColor = Color.Navy
-        DataGridView1.Rows(0).Cells(2).Style.BackColor = Color.AliceBlue
-        DataGridView1.Rows(0).Cells(2).Style.ForeColor = Color.Navy
-        DataGridView1.Rows(0).Cells(3).Style.Alignment = DataGridViewContentAlignment.TopRight
-        ' "N0" shows thousands separators and no decimals. These styles are applied to row 0 each
-        ' time rows are added.
-        DataGridView1.Rows(0).Cells(3).Style.Format = "N0"
-        DataGridView1.Rows(0).Cells(3).Style.BackColor = Color.AliceBlue
-        DataGridView1.Rows(0).Cells(3).Style.ForeColor = Color.Navy
-        DataGridView1.Rows(0).Cells(4).Style.Alignment = DataGridViewContentAlignment.TopRight
-        DataGridView1.Rows(0).Cells(4).Style.Format = "N0"
-        DataGridView1.Rows(0).Cells(4).Style.BackColor = Color.AliceBlue
-        DataGridView1.Rows(0).Cells(4).Style.ForeColor = Color.Navy
-        DataGridView1.Rows(0).Cells(5).Style.Alignment = DataGridViewContentAlignment.TopRight
-        DataGridView1.Rows(0).Cells(5).Style.Format = "N0"
-        DataGridView1.Rows(0).Cells(5).Style.BackColor = Color.AliceBlue
-        DataGridView1.Rows(0).Cells(5).Style.ForeColor = Color.Navy
-        DataGridView1.Rows(0).Cells(6).Style.Alignment = DataGridViewContentAlignment.TopRight
-        DataGridView1.Rows(0).Cells(6).Style.Format = "N0"
-        DataGridView1.Rows(0).Cells(6).Style.BackColor = Color.AliceBlue
-        DataGridView1.Rows(0).Cells(6).Style.ForeColor = Color.Navy
+        For fila As Integer = e.RowIndex To e.RowIndex + e.RowCount - 1
+            DataGridView1.Rows(fila).Cells(0).Style.BackColor = Color.AliceBlue
+            DataGridView1.Rows(fila).Cells(0).Style.ForeColor = Color.Navy
+            DataGridView1.Rows(fila).Cells(1).Style.BackColor = Color.AliceBlue
+            DataGridView1.Rows(fila).Cells(1).Style.ForeColor = Color.Navy
+            DataGridView1.Rows(fila).Cells(2).Style.BackColor = Color.AliceBlue
+            DataGridView1.Rows(fila).Cells(2).Style.ForeColor = Color.Navy
+            DataGridView1.Rows(fila).Cells(3).Style.Alignment = DataGridViewContentAlignment.TopRight
+            ' "N0" shows thousands separators and no decimals. These styles are applied to each row
+            ' added.
+            DataGridView1.Rows(fila).Cells(3).Style.Format = "N0"
+            DataGridView1.Rows(fila).Cells(3).Style.BackColor = Color.AliceBlue
+            DataGridView1.Rows(fila).Cells(3).Style.ForeColor = Color.Navy
+            DataGridView1.Rows(fila).Cells(4).Style.Alignment = DataGridViewContentAlignment.TopRight
+            DataGridView1.Rows(fila).Cells(4).Style.Format = "N0"
+            DataGridView1.Rows(fila).Cells(4).Style.BackColor = Color.AliceBlue
+            DataGridView1.Rows(fila).Cells(4).Style.ForeColor = Color.Navy
+            DataGridView1.Rows(fila).Cells(5).Style.Alignment = DataGridViewContentAlignment.TopRight
+            DataGridView1.Rows(fila).Cells(5).Style.Format = "N0"
+            DataGridView1.Rows(fila).Cells(5).Style.BackColor = Color.AliceBlue
+            DataGridView1.Rows(fila).Cells(5).Style.ForeColor = Color.Navy
+            DataGridView1.Rows(fila).Cells(6).Style.Alignment = DataGridViewContentAlignment.TopRight
+            DataGridView1.Rows(fila).Cells(6).Style.Format = "N0"
+            DataGridView1.Rows(fila).Cells(6).Style.BackColor = Color.AliceBlue
+            DataGridView1.Rows(fila).Cells(6).Style.ForeColor = Color.Navy
+        Next
     End Sub
 
     Private Sub SalirToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles SalirToolStripMenuItem.Click
