@@ -1,7 +1,7 @@
 Imports System.IO
 
 ''' <summary>
-''' Settings of the mail sender (001_ConsoleApplication1), kept in datosmai.dbf beside the program
+''' Settings of the mail sender (ConsoleApplication1), kept in datosmai.dbf beside the program
 ''' with the folio of the invoice date chosen in inicial: that is the folio whose summaries are sent.
 ''' </summary>
 Public Class DatosMail
