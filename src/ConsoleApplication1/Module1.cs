@@ -4,14 +4,12 @@ using System.IO;
 using System.Net;
 using System.Net.Mail;
 using System.Reflection;
-using System.Runtime.CompilerServices;
 using Microsoft.VisualBasic;
 using Microsoft.VisualBasic.CompilerServices;
 
 namespace ConsoleApplication1
 {
-    [StandardModule]
-    internal sealed class Module1
+    internal static class Module1
     {
         [STAThread]
         public static void Main()
@@ -22,11 +20,11 @@ namespace ConsoleApplication1
             StreamWriter lineaE;
             ADODB.Recordset rst;
             ADODB.Recordset rst2;
-            string t1;
-            string t2;
+            string origen;
+            string usuario;
             // Only the time of day is kept. It is used in the final message.
             string hora_inicio = DateAndTime.Now.TimeOfDay.ToString();
-            int sum = 0;
+            int subtotal = 0;
             string Direccion;
             Direccion = My.MyProject.Application.Info.DirectoryPath;
             // Without the datosmai settings table, nothing is built or sent.
@@ -51,8 +49,8 @@ namespace ConsoleApplication1
                 parametros = Missing.Value;
                 rst = cmd.Execute(out afectados, ref parametros, -1);
                 server = rst.Fields["mailserver"].Value.ToString();
-                t1 = rst.Fields["mailorigen"].Value.ToString();
-                t2 = rst.Fields["user"].Value.ToString();
+                origen = rst.Fields["mailorigen"].Value.ToString();
+                usuario = rst.Fields["user"].Value.ToString();
                 string pass = rst.Fields["pass"].Value.ToString();
                 MsgAsunto = rst.Fields["asunto"].Value.ToString();
                 MsgTexto = rst.Fields["mensaje"].Value.ToString();
@@ -71,11 +69,11 @@ namespace ConsoleApplication1
                 lineaE = new StreamWriter(carpeta + "\\lista_envio.txt");
                 StreamWriter linea = null;
                 string texto;
-                int subtotal = 0;
+                int total = 0;
                 while (!rst.EOF)
                 {
                     // Entries with an empty campo1 have no destination and are skipped.
-                    if (Operators.CompareString(rst.Fields["campo1"].Value.ToString(), "", false) != 0)
+                    if (rst.Fields["campo1"].Value.ToString() != "")
                     {
                         // Each row is one concept per phone line for this contact. Amounts are
                         // multiplied by 1.19 except in the '09.- Otros Servicios' group, so a
@@ -85,15 +83,15 @@ namespace ConsoleApplication1
                         cmd.ActiveConnection = cnn;
                         parametros = Missing.Value;
                         rst2 = cmd.Execute(out afectados, ref parametros, -1);
-                        string vr = " ";
-                        string vr1 = " ";
+                        string rutAnterior = " ";
+                        string celularAnterior = " ";
                         string archivo = "c:\\adjunto.txt.txt";
                         while (!rst2.EOF)
                         {
-                            // A new summary file is opened whenever the RUT changes. vr starts as
-                            // " ", so the first row always opens a file and writes the three
-                            // header lines.
-                            if (Operators.CompareString(vr, rst2.Fields["rut"].Value.ToString(), false) != 0)
+                            // A new summary file is opened whenever the RUT changes. rutAnterior
+                            // starts as " ", so the first row always opens a file and writes the
+                            // three header lines.
+                            if (rutAnterior != rst2.Fields["rut"].Value.ToString())
                             {
                                 archivo = carpeta + "\\Resumen_" + rst2.Fields["rut"].Value.ToString() + "_" + strFolio + ".csv";
                                 // If a summary for this RUT and folio already exists, processing
@@ -104,74 +102,72 @@ namespace ConsoleApplication1
                                     break;
                                 }
                                 linea = new StreamWriter(archivo);
-                                texto = "";
-                                texto += "RESUMEN CONSOLIDADO";
+                                texto = "RESUMEN CONSOLIDADO";
                                 linea.WriteLine(texto);
                                 texto = "";
                                 linea.WriteLine(texto);
                                 texto = "CELULAR;GRUPO;ITEM;CONCEPTO;UNIDADES UTILIZADAS;NETO;DESCUENTO;TOTAL";
                                 linea.WriteLine(texto);
+                                total = 0;
                                 subtotal = 0;
-                                sum = 0;
                             }
-                            texto = "";
-                            texto = texto + rst2.Fields["celular"].Value.ToString() +
+                            texto = rst2.Fields["celular"].Value.ToString() +
                                 ";" + rst2.Fields["grupo"].Value.ToString() + ";" +
                                 rst2.Fields["item"].Value.ToString() + ";" +
                                 rst2.Fields["concepto"].Value.ToString() + ";" +
                                 rst2.Fields["UNIDADES UTILIZADAS"].Value.ToString() + ";" +
-                                Strings.Format(RuntimeHelpers.GetObjectValue(rst2.Fields["NETO"].Value), "##,##0") + ";" +
-                                Strings.Format(RuntimeHelpers.GetObjectValue(rst2.Fields["DESCTO"].Value), "##,##0") + ";" +
-                                Strings.Format(RuntimeHelpers.GetObjectValue(rst2.Fields["TOTAL"].Value), "##,##0");
+                                Strings.Format(rst2.Fields["NETO"].Value, "##,##0") + ";" +
+                                Strings.Format(rst2.Fields["DESCTO"].Value, "##,##0") + ";" +
+                                Strings.Format(rst2.Fields["TOTAL"].Value, "##,##0");
                             linea.WriteLine(texto);
                             // Conversions.ToInteger rounds a fractional TOTAL, for example 1190.5
                             // becomes 1190 with banker's rounding. A value beyond the int range
                             // throws.
+                            total = Conversions.ToInteger(Operators.AddObject(total, rst2.Fields["TOTAL"].Value));
                             subtotal = Conversions.ToInteger(Operators.AddObject(subtotal, rst2.Fields["TOTAL"].Value));
-                            sum = Conversions.ToInteger(Operators.AddObject(sum, rst2.Fields["TOTAL"].Value));
-                            vr = rst2.Fields["rut"].Value.ToString();
-                            vr1 = rst2.Fields["celular"].Value.ToString();
+                            rutAnterior = rst2.Fields["rut"].Value.ToString();
+                            celularAnterior = rst2.Fields["celular"].Value.ToString();
                             rst2.MoveNext();
                             // After the last row, the final phone-line subtotal and the grand
                             // total are written. The file is then closed and "campo1;path" is
                             // added to the send list, so only finished files are e-mailed.
                             if (rst2.EOF)
                             {
-                                texto = ";;;;;;SUBTOTAL;" + sum.ToString();
+                                texto = ";;;;;;SUBTOTAL;" + subtotal.ToString();
                                 linea.WriteLine(texto);
                                 texto = "";
                                 linea.WriteLine(texto);
                                 linea.WriteLine(texto);
-                                sum = 0;
-                                texto = ";;;;;;TOTAL;" + subtotal.ToString();
+                                subtotal = 0;
+                                texto = ";;;;;;TOTAL;" + total.ToString();
                                 linea.WriteLine(texto);
                                 linea.Close();
                                 lineaE.WriteLine(rst.Fields["campo1"].Value.ToString() + ";" + archivo);
                                 break;
                             }
-                            // A change of phone number closes that line's block. sum restarts at
-                            // zero, while subtotal keeps accumulating toward the contact's TOTAL.
-                            if (Operators.CompareString(vr1, rst2.Fields["celular"].Value.ToString(), false) != 0)
+                            // A change of phone number closes that line's block. subtotal restarts
+                            // at zero, while total keeps accumulating toward the contact's TOTAL.
+                            if (celularAnterior != rst2.Fields["celular"].Value.ToString())
                             {
-                                texto = ";;;;;;SUBTOTAL;" + sum.ToString();
+                                texto = ";;;;;;SUBTOTAL;" + subtotal.ToString();
                                 linea.WriteLine(texto);
                                 texto = "";
                                 linea.WriteLine(texto);
                                 linea.WriteLine(texto);
-                                sum = 0;
+                                subtotal = 0;
                             }
                             // A RUT change mid-recordset writes totals and closes the current
-                            // file. The next iteration then opens the new file, because vr still
-                            // holds the old RUT.
-                            if (Operators.CompareString(vr, rst2.Fields["rut"].Value.ToString(), false) != 0)
+                            // file. The next iteration then opens the new file, because rutAnterior
+                            // still holds the old RUT.
+                            if (rutAnterior != rst2.Fields["rut"].Value.ToString())
                             {
-                                texto = ";;;;;SUBTOTAL;" + sum.ToString();
+                                texto = ";;;;;SUBTOTAL;" + subtotal.ToString();
                                 linea.WriteLine(texto);
                                 texto = "";
                                 linea.WriteLine(texto);
                                 linea.WriteLine(texto);
-                                sum = 0;
-                                texto = ";;;;;TOTAL;" + subtotal.ToString();
+                                subtotal = 0;
+                                texto = ";;;;;TOTAL;" + total.ToString();
                                 linea.WriteLine(texto);
                                 linea.Close();
                                 lineaE.WriteLine(rst.Fields["campo1"].Value.ToString() + ";" + archivo);
@@ -184,9 +180,9 @@ namespace ConsoleApplication1
                 cnn.Close();
                 // The configured origin address is both sender and default recipient. Real
                 // recipients are added per entry.
-                msg = new MailMessage(t1, t1);
+                msg = new MailMessage(origen, origen);
                 SmtpClient SmtpServer = new SmtpClient();
-                loginInfo = new NetworkCredential(t2, pass);
+                loginInfo = new NetworkCredential(usuario, pass);
                 SmtpServer.Credentials = loginInfo;
                 SmtpServer.Host = server;
                 ArrayList Lista = new ArrayList();
@@ -208,7 +204,7 @@ namespace ConsoleApplication1
                     // the text after it is the attachment path.
                     for (y = 0; y <= s.Length - 1; y++)
                     {
-                        if (Operators.CompareString(Conversions.ToString(s[y]), ";", false) == 0)
+                        if (s[y] == ';')
                         {
                             msg.Subject = MsgAsunto;
                             msg.Body = MsgTexto;
