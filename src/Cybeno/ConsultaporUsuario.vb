@@ -12,7 +12,7 @@ Public Class ConsultaporUsuario
     Dim base As String
     Dim filaimpresa As Integer
 
-    Private Sub Form3_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
+    Private Sub ConsultaporUsuario_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
         ruta = Application.StartupPath.ToString
         condbf.ConnectionString = "DefaultDir=" + ruta + ";Driver={Microsoft dBASE Driver (*.dbf)};SourceType=DBF;SourceDB=" + ruta
         condbf.Open()

@@ -22,8 +22,8 @@ Public Class FacturacionTop
     ''' </summary>
     Dim nombre As Integer
 
-    Private Sub Form5_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
-        Dim s12, s23, s34, s45 As Double
+    Private Sub FacturacionTop_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
+        Dim sumaDescto, sumaIva, sumaNeto, sumaTotal As Double
         ruta = Application.StartupPath.ToString
         ' The dBASE driver reads .dbf files from the startup folder, so a table name is a file
         ' name there.
@@ -43,10 +43,10 @@ Public Class FacturacionTop
         comdbf.ActiveConnection = condbf
         rs = comdbf.Execute
 
-        Dim cmdBuilder As OleDbDataAdapter = New OleDbDataAdapter() '' fill a DataSet instance with the command object's result 
+        Dim da As OleDbDataAdapter = New OleDbDataAdapter() '' fill a DataSet instance with the command object's result 
         Dim dataSet As DataSet = New DataSet("MyTable")
         ' Copies the ADO recordset into a DataTable so the grid can bind to it.
-        cmdBuilder.Fill(dataSet, rs, "MyTable")
+        da.Fill(dataSet, rs, "MyTable")
 
         Dim dataTable As DataTable = dataSet.Tables(0)
         ' Appends a blank row that becomes the totals row. This is why the status count subtracts
@@ -62,28 +62,28 @@ Public Class FacturacionTop
         ' The sums are Double, so the fractions of the rows, such as the 19% IVA, add up without
         ' rounding.
         For r As Integer = 0 To DataGridView1.RowCount - 2
-            ' Any column index above 5 adds into s45. The query returns exactly 7 columns, so that
-            ' is only column 6.
+            ' Any column index above 5 adds into sumaTotal. The query returns exactly 7 columns, so
+            ' that is only column 6.
             For c As Integer = 3 To DataGridView1.ColumnCount - 1
                 If c = 3 Then
-                    ' Column 3 sums into s34, column 4 into s12, column 5 into s23 and column 6
-                    ' into s45.
-                    s34 = s34 + DataGridView1.Item(c, r).Value
+                    ' Column 3 is the net, column 4 the discount, column 5 the IVA and column 6
+                    ' the total.
+                    sumaNeto = sumaNeto + DataGridView1.Item(c, r).Value
                 ElseIf c = 4 Then
-                    s12 = s12 + DataGridView1.Item(c, r).Value
+                    sumaDescto = sumaDescto + DataGridView1.Item(c, r).Value
                 ElseIf c = 5 Then
-                    s23 = s23 + DataGridView1.Item(c, r).Value
+                    sumaIva = sumaIva + DataGridView1.Item(c, r).Value
                 Else
-                    s45 = s45 + DataGridView1.Item(c, r).Value
+                    sumaTotal = sumaTotal + DataGridView1.Item(c, r).Value
                 End If
             Next
         Next
 
         DataGridView1.Rows.Item(DataGridView1.Rows.Count - 1).Cells(1).Value = "TOTAL"
-        DataGridView1.Rows.Item(DataGridView1.Rows.Count - 1).Cells(3).Value = s34
-        DataGridView1.Rows.Item(DataGridView1.Rows.Count - 1).Cells(4).Value = s12
-        DataGridView1.Rows.Item(DataGridView1.Rows.Count - 1).Cells(5).Value = s23
-        DataGridView1.Rows.Item(DataGridView1.Rows.Count - 1).Cells(6).Value = s45
+        DataGridView1.Rows.Item(DataGridView1.Rows.Count - 1).Cells(3).Value = sumaNeto
+        DataGridView1.Rows.Item(DataGridView1.Rows.Count - 1).Cells(4).Value = sumaDescto
+        DataGridView1.Rows.Item(DataGridView1.Rows.Count - 1).Cells(5).Value = sumaIva
+        DataGridView1.Rows.Item(DataGridView1.Rows.Count - 1).Cells(6).Value = sumaTotal
 
         DataGridView1.Rows.Item(DataGridView1.Rows.Count - 1).Cells(0).Style.Font = New Drawing.Font("Microsoft Sans Serif", 8, Drawing.FontStyle.Bold)
         DataGridView1.Rows.Item(DataGridView1.Rows.Count - 1).Cells(3).Style.Font = New Drawing.Font("Microsoft Sans Serif", 8, Drawing.FontStyle.Bold)
@@ -145,9 +145,9 @@ Public Class FacturacionTop
         comdbf.ActiveConnection = condbf
         rs = comdbf.Execute
 
-        Dim cmdBuilder As OleDbDataAdapter = New OleDbDataAdapter() '' fill a DataSet instance with the command object's result 
+        Dim da As OleDbDataAdapter = New OleDbDataAdapter() '' fill a DataSet instance with the command object's result 
         Dim dataSet As DataSet = New DataSet("MyTable")
-        cmdBuilder.Fill(dataSet, rs, "MyTable")
+        da.Fill(dataSet, rs, "MyTable")
 
         Dim dataTable As DataTable = dataSet.Tables(0)
         dataTable.Rows.Add()
@@ -186,7 +186,7 @@ Public Class FacturacionTop
     Private Sub VerTOP10ToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles VerTOP10ToolStripMenuItem.Click
         Cursor.Current = Cursors.WaitCursor
         ' These sums are local, so every click starts them at 0.
-        Dim s12, s23, s34, s45 As Double
+        Dim sumaDescto, sumaIva, sumaNeto, sumaTotal As Double
         ruta = Application.StartupPath.ToString
         condbf.ConnectionString = "DefaultDir=" + ruta + ";Driver={Microsoft dBASE Driver (*.dbf)};SourceType=DBF;SourceDB=" + ruta
         condbf.Open()
@@ -198,9 +198,9 @@ Public Class FacturacionTop
         comdbf.ActiveConnection = condbf
         rs = comdbf.Execute
 
-        Dim cmdBuilder As OleDbDataAdapter = New OleDbDataAdapter() '' fill a DataSet instance with the command object's result 
+        Dim da As OleDbDataAdapter = New OleDbDataAdapter() '' fill a DataSet instance with the command object's result 
         Dim dataSet As DataSet = New DataSet("MyTable")
-        cmdBuilder.Fill(dataSet, rs, "MyTable")
+        da.Fill(dataSet, rs, "MyTable")
 
         Dim dataTable As DataTable = dataSet.Tables(0)
         dataTable.Rows.Add()
@@ -213,22 +213,22 @@ Public Class FacturacionTop
         For r As Integer = 0 To DataGridView1.RowCount - 2
             For c As Integer = 3 To DataGridView1.ColumnCount - 1
                 If c = 3 Then
-                    s34 = s34 + DataGridView1.Item(c, r).Value
+                    sumaNeto = sumaNeto + DataGridView1.Item(c, r).Value
                 ElseIf c = 4 Then
-                    s12 = s12 + DataGridView1.Item(c, r).Value
+                    sumaDescto = sumaDescto + DataGridView1.Item(c, r).Value
                 ElseIf c = 5 Then
-                    s23 = s23 + DataGridView1.Item(c, r).Value
+                    sumaIva = sumaIva + DataGridView1.Item(c, r).Value
                 Else
-                    s45 = s45 + DataGridView1.Item(c, r).Value
+                    sumaTotal = sumaTotal + DataGridView1.Item(c, r).Value
                 End If
             Next
         Next
 
         DataGridView1.Rows.Item(DataGridView1.Rows.Count - 1).Cells(1).Value = "TOTAL"
-        DataGridView1.Rows.Item(DataGridView1.Rows.Count - 1).Cells(3).Value = s34
-        DataGridView1.Rows.Item(DataGridView1.Rows.Count - 1).Cells(4).Value = s12
-        DataGridView1.Rows.Item(DataGridView1.Rows.Count - 1).Cells(5).Value = s23
-        DataGridView1.Rows.Item(DataGridView1.Rows.Count - 1).Cells(6).Value = s45
+        DataGridView1.Rows.Item(DataGridView1.Rows.Count - 1).Cells(3).Value = sumaNeto
+        DataGridView1.Rows.Item(DataGridView1.Rows.Count - 1).Cells(4).Value = sumaDescto
+        DataGridView1.Rows.Item(DataGridView1.Rows.Count - 1).Cells(5).Value = sumaIva
+        DataGridView1.Rows.Item(DataGridView1.Rows.Count - 1).Cells(6).Value = sumaTotal
 
         DataGridView1.Rows.Item(DataGridView1.Rows.Count - 1).Cells(0).Style.Font = New Drawing.Font("Microsoft Sans Serif", 8, Drawing.FontStyle.Bold)
         DataGridView1.Rows.Item(DataGridView1.Rows.Count - 1).Cells(3).Style.Font = New Drawing.Font("Microsoft Sans Serif", 8, Drawing.FontStyle.Bold)

@@ -26,7 +26,7 @@ Public Class Form6
     Dim ii As New modulo.item
     Dim nombre_empresa, rut_empresa As String
     Dim campo_text As String
-    Private Sub Form3_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Load
+    Private Sub Form6_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Load
 
         Try
             ruta = Application.StartupPath.ToString
@@ -672,7 +672,7 @@ Public Class Form6
             Dim xlHoja As Microsoft.Office.Interop.Excel.Worksheet
             Dim dia As String
             Dim mes As String
-            Dim back As String
+            Dim fecha As String
             Dim ano As String
             misDatos = System.Reflection.Missing.Value
             xlLibro = xlApp.Workbooks.Add(misDatos)
@@ -694,8 +694,8 @@ Public Class Form6
                 mes = DateTime.Today.Month.ToString
             End If
             ano = DateTime.Today.Year.ToString
-            back = dia & "-" & mes & "-" & ano
-            SaveFileDialog1.FileName = "Resumen_" + ComboBox2.Text + "_" + ComboBox1.Text + "_" & back & ".xls"
+            fecha = dia & "-" & mes & "-" & ano
+            SaveFileDialog1.FileName = "Resumen_" + ComboBox2.Text + "_" + ComboBox1.Text + "_" & fecha & ".xls"
             Try
             If SaveFileDialog1.ShowDialog() = Windows.Forms.DialogResult.OK Then
                 If Not SaveFileDialog1.FileName = "" Then

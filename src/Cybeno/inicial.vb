@@ -292,7 +292,7 @@ Public Class inicial
         End If
     End Sub
 
-    Private Sub Form1_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Load
+    Private Sub inicial_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Load
         Me.Left = (Screen.PrimaryScreen.WorkingArea.Width - Me.Width) / 2
         Me.Top = (Screen.PrimaryScreen.WorkingArea.Height - Me.Height) / 2
         Labelstatus.Text = Date.Today
@@ -642,7 +642,7 @@ Public Class inicial
     Private Sub ComboBox2_SelectedIndexChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ComboBox2.SelectedIndexChanged
         Try
 
-            Dim fecha As String
+            Dim folio As String
 
             condbf.ConnectionString = "DefaultDir=" & ruta & ";Driver={Microsoft dBASE Driver (*.dbf)};SourceType=DBF;SourceDB=" & ruta
             condbf.Open()
@@ -650,8 +650,8 @@ Public Class inicial
             comdbf.ActiveConnection = condbf
             lector = comdbf.Execute
 
-            fecha = lector.Fields("folio").Value.ToString
-            comdbf.CommandText = "select nombre,rut,ciclo,folio,codigo,marca from " & fecha
+            folio = lector.Fields("folio").Value.ToString
+            comdbf.CommandText = "select nombre,rut,ciclo,folio,codigo,marca from " & folio
 
             comdbf.ActiveConnection = condbf
             lector = comdbf.Execute
