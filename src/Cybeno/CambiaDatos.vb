@@ -57,7 +57,7 @@ Public Class CambiaDatos
             MsgBox("MAL")
             Exit Sub
         End If
-        XXX.Show()
+        ResumenGeneral.Show()
 
 
     End Sub

@@ -56,7 +56,7 @@ Public Class ReportesTests
         Dim cd As Form = Forma("CambiaDatos")
         Elegir(cd, "ComboBox2", "Centro Costo")
         Clic(cd, "Button1")
-        Assert.Equal({"Ana|Ventas|15,360|-1,000|1,778|16,138", "Luis|Finanzas|8,000|0|1,520|9,520"}, Celdas(Forma("XXX")))
+        Assert.Equal({"Ana|Ventas|15,360|-1,000|1,778|16,138", "Luis|Finanzas|8,000|0|1,520|9,520"}, Celdas(Forma("ResumenGeneral")))
     End Sub
 
     <Fact>

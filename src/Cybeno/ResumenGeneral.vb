@@ -2,10 +2,10 @@
 ''' Resumen General: the chosen folio summed per user, beside the centroco field picked in
 ''' CambiaDatos (nombre, the cost centre, or a TRADUCCI campo), with the IVA rule of Form6.
 ''' </summary>
-Public Class XXX
+Public Class ResumenGeneral
     Inherits Listado
 
-    Private Sub XXX_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
+    Private Sub ResumenGeneral_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
         Me.Text = "Resumen General"
         Dim ii As item = inicial.ComboBox1.Items(inicial.ComboBox1.SelectedIndex)
         Dim campo As item = CambiaDatos.ComboBox2.Items(CambiaDatos.ComboBox2.SelectedIndex)
