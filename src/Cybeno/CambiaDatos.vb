@@ -27,7 +27,7 @@ Public Class CambiaDatos
     Dim campo_text As String
 
     Private Sub CambiaDatos_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Load
-        ruta = Application.StartupPath.ToString
+        ruta = Application.StartupPath
         With condbf
             ' Both the default folder and the dBASE source are the startup folder, so TRADUCCI
             ' must sit beside the executable.

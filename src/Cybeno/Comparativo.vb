@@ -36,7 +36,7 @@ Public Class Comparativo
             procesar.Kill()
         Next
 
-        ruta = Application.StartupPath.ToString
+        ruta = Application.StartupPath
         ' The dBASE driver reads .dbf tables from the application's startup folder, so CARGAS.dbf
         ' and the folio tables must be there.
         condbf.ConnectionString = "DefaultDir=" & ruta & ";Driver={Microsoft dBASE Driver (*.dbf)};SourceType=DBF;SourceDB=" & ruta
@@ -176,7 +176,7 @@ Public Class Comparativo
             name_tipo = "GRUPO"
             ' Each branch repeats the same open, fill, sort and close steps. The close at the end
             ' is needed because the next pick opens the connection again.
-            ruta = Application.StartupPath.ToString
+            ruta = Application.StartupPath
             condbf.ConnectionString = "DefaultDir=" & ruta & ";Driver={Microsoft dBASE Driver (*.dbf)};SourceType=DBF;SourceDB=" & ruta
             condbf.Open()
 
@@ -229,7 +229,7 @@ Public Class Comparativo
                 Next
             End If
             name_tipo = "SubGrupo"
-            ruta = Application.StartupPath.ToString
+            ruta = Application.StartupPath
             condbf.ConnectionString = "DefaultDir=" & ruta & ";Driver={Microsoft dBASE Driver (*.dbf)};SourceType=DBF;SourceDB=" & ruta
             condbf.Open()
 
@@ -280,7 +280,7 @@ Public Class Comparativo
                 Next
             End If
             name_tipo = "CONCEPTO"
-            ruta = Application.StartupPath.ToString
+            ruta = Application.StartupPath
             condbf.ConnectionString = "DefaultDir=" & ruta & ";Driver={Microsoft dBASE Driver (*.dbf)};SourceType=DBF;SourceDB=" & ruta
             condbf.Open()
 
@@ -411,7 +411,7 @@ Public Class Comparativo
         e.Graphics.DrawString("Rut", printFont, System.Drawing.Brushes.Black, 40, 100)
         e.Graphics.DrawString(": " & rut_empresa.ToString, printFont, System.Drawing.Brushes.Black, 150, 100)
         e.Graphics.DrawString("Código Cliente", printFont, System.Drawing.Brushes.Black, 300, 100)
-        e.Graphics.DrawString(": " & inicial.ComboBox2.Text.ToString, printFont, System.Drawing.Brushes.Black, 410, 100)
+        e.Graphics.DrawString(": " & inicial.ComboBox2.Text, printFont, System.Drawing.Brushes.Black, 410, 100)
 
         e.Graphics.DrawLine(Pens.Black, 43, 140, 1000, 140)
 
@@ -512,7 +512,6 @@ Public Class Comparativo
                 Dim xlWs As Excel.Worksheet
                 Dim NumFila As Integer
                 Dim NumCol As Integer
-                Dim value As Object
                 Dim renglon As String
                 Dim dia As String
                 Dim fecha_archivo As String
@@ -523,7 +522,6 @@ Public Class Comparativo
                 xlWb = xlAp.Workbooks.Add(val)
                 xlWs = xlWb.Sheets(1)
                 ' definimos el filtro para el dialogo
-                Dim aleatorio As New System.Random
                 SaveFileDialog1.DefaultExt = "xls"
                 SaveFileDialog1.Filter = "Archivos de Microsoft Excel (*.xls)|*.xls"
 
@@ -554,7 +552,7 @@ Public Class Comparativo
                         For NumCol = 0 To Me.DataGridView1.ColumnCount - 1
                             ' Excel cells are 1-based and row 1 holds the headers, so grid row n
                             ' goes to sheet row n + 2 and grid column n to sheet column n + 1.
-                            xlWs.Cells(1, NumCol + 1) = Me.DataGridView1.Columns(NumCol).HeaderText.ToString
+                            xlWs.Cells(1, NumCol + 1) = Me.DataGridView1.Columns(NumCol).HeaderText
                             xlWs.Cells(1, NumCol + 1).Font.Bold = True
                         Next
                         ' contenido
@@ -578,7 +576,7 @@ Public Class Comparativo
 
                         Next
                         ' Guardamos el libro y lo cerramos
-                        xlWs.SaveAs(SaveFileDialog1.FileName.ToString, Excel.XlFileFormat.xlExcel8)
+                        xlWs.SaveAs(SaveFileDialog1.FileName, Excel.XlFileFormat.xlExcel8)
                         MessageBox.Show("Archivo Guardado", "Aviso", MessageBoxButtons.OK, MessageBoxIcon.Information)
                     Else
                         MessageBox.Show("Debe Elegir Archivo", "Error", MessageBoxButtons.OK, MessageBoxIcon.Warning)

@@ -13,7 +13,7 @@ Public Class ConsultaporUsuario
     Dim filaimpresa As Integer
 
     Private Sub ConsultaporUsuario_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
-        ruta = Application.StartupPath.ToString
+        ruta = Application.StartupPath
         condbf.ConnectionString = "DefaultDir=" + ruta + ";Driver={Microsoft dBASE Driver (*.dbf)};SourceType=DBF;SourceDB=" + ruta
         condbf.Open()
         comdbf.CommandText = "select distinct folio from CARGAS.dbf"
@@ -54,7 +54,7 @@ Public Class ConsultaporUsuario
             Next y
         End If
         TextBox1.Text = ""
-        ruta = Application.StartupPath.ToString
+        ruta = Application.StartupPath
         condbf.ConnectionString = "DefaultDir=" + ruta + ";Driver={Microsoft dBASE Driver (*.dbf)};SourceType=DBF;SourceDB=" + ruta
         condbf.Open()
         xx = ComboBox1.Items(ComboBox1.SelectedIndex)
@@ -287,20 +287,19 @@ Public Class ConsultaporUsuario
             conteo2 = i
         End If
 
-        Dim ancho As Integer
         e.Graphics.DrawString("RESUMEN DE CONSUMO", fuente2, System.Drawing.Brushes.Black, 40, 40)
         e.Graphics.DrawString("Fecha Reporte", fuente, System.Drawing.Brushes.Black, 40, 60)
         e.Graphics.DrawString(": " + Date.Today.ToShortDateString, fuente, System.Drawing.Brushes.Black, 150, 60)
         e.Graphics.DrawString("Cliente", fuente, System.Drawing.Brushes.Black, 40, 80)
         e.Graphics.DrawString(": " + inicial.Label2.Text, fuente, System.Drawing.Brushes.Black, 150, 80)
         e.Graphics.DrawString("Código Cliente", fuente, System.Drawing.Brushes.Black, 40, 100)
-        e.Graphics.DrawString(": " + inicial.ComboBox2.Text.ToString, fuente, System.Drawing.Brushes.Black, 150, 100)
+        e.Graphics.DrawString(": " + inicial.ComboBox2.Text, fuente, System.Drawing.Brushes.Black, 150, 100)
         e.Graphics.DrawString("Usuario", fuente, System.Drawing.Brushes.Black, 40, 120)
         e.Graphics.DrawString(": " + Label_usuario.Text, fuente, System.Drawing.Brushes.Black, 150, 120)
         e.Graphics.DrawString("Celular", fuente, System.Drawing.Brushes.Black, 40, 140)
-        e.Graphics.DrawString(": " + Label_celular.Text.ToString, fuente, System.Drawing.Brushes.Black, 150, 140)
+        e.Graphics.DrawString(": " + Label_celular.Text, fuente, System.Drawing.Brushes.Black, 150, 140)
         e.Graphics.DrawString("Centro de Costo", fuente, System.Drawing.Brushes.Black, 300, 140)
-        e.Graphics.DrawString(": " + Label_centro_costo.Text.ToString, fuente, System.Drawing.Brushes.Black, 410, 140)
+        e.Graphics.DrawString(": " + Label_centro_costo.Text, fuente, System.Drawing.Brushes.Black, 410, 140)
         e.Graphics.DrawString("Factura N°", fuente, System.Drawing.Brushes.Black, 40, 160)
         e.Graphics.DrawString(": " + Label_factura.Text, fuente, System.Drawing.Brushes.Black, 150, 160)
         e.Graphics.DrawString("Fecha Emisión", fuente, System.Drawing.Brushes.Black, 300, 160)
@@ -424,7 +423,7 @@ Public Class ConsultaporUsuario
                 DataGridView1.Rows.RemoveAt(y)
             Next y
         End If
-        ruta = Application.StartupPath.ToString
+        ruta = Application.StartupPath
         condbf.ConnectionString = "DefaultDir=" + ruta + ";Driver={Microsoft dBASE Driver (*.dbf)};SourceType=DBF;SourceDB=" + ruta
         condbf.Open()
         If Not IsNumeric(TextBox1.Text) Then
@@ -590,7 +589,6 @@ Public Class ConsultaporUsuario
         Dim xlApp As Microsoft.Office.Interop.Excel.Application = New Microsoft.Office.Interop.Excel.Application
         Dim xlLibro As Microsoft.Office.Interop.Excel.Workbook = xlApp.Workbooks.Add(missValue)
         Dim xlHoja1 As Microsoft.Office.Interop.Excel.Worksheet = xlLibro.Sheets(1)
-        Dim r1 As New Random
 
         SaveFileDialog1.DefaultExt = "xls"
         SaveFileDialog1.Filter = "Archivos de Microsoft Excel (*.xls)|*.xls"
@@ -604,7 +602,7 @@ Public Class ConsultaporUsuario
 
                 'RECORRER COLUMNAS
                 For i As Integer = 0 To DataGridView1.ColumnCount - 1
-                    xlHoja1.Cells(1, i + 1) = DataGridView1.Columns(i).HeaderText.ToString
+                    xlHoja1.Cells(1, i + 1) = DataGridView1.Columns(i).HeaderText
                 Next
 
                 'RECORRER FILAS y COLUMNAS
@@ -634,7 +632,7 @@ Public Class ConsultaporUsuario
                     Next j
                 Next
 
-                xlHoja1.SaveAs(SaveFileDialog1.FileName.ToString, Microsoft.Office.Interop.Excel.XlFileFormat.xlExcel8)
+                xlHoja1.SaveAs(SaveFileDialog1.FileName, Microsoft.Office.Interop.Excel.XlFileFormat.xlExcel8)
                 Me.Cursor = Cursors.Default
                 MessageBox.Show("Archivo Guardado", "Aviso", MessageBoxButtons.OK, MessageBoxIcon.Information)
 

@@ -24,7 +24,7 @@ Public Class FacturacionTop
 
     Private Sub FacturacionTop_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
         Dim sumaDescto, sumaIva, sumaNeto, sumaTotal As Double
-        ruta = Application.StartupPath.ToString
+        ruta = Application.StartupPath
         ' The dBASE driver reads .dbf files from the startup folder, so a table name is a file
         ' name there.
         condbf.ConnectionString = "DefaultDir=" + ruta + ";Driver={Microsoft dBASE Driver (*.dbf)};SourceType=DBF;SourceDB=" + ruta
@@ -134,7 +134,7 @@ Public Class FacturacionTop
 
     Private Sub VerTodosToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles VerTodosToolStripMenuItem.Click
         Cursor.Current = Cursors.WaitCursor
-        ruta = Application.StartupPath.ToString
+        ruta = Application.StartupPath
         condbf.ConnectionString = "DefaultDir=" + ruta + ";Driver={Microsoft dBASE Driver (*.dbf)};SourceType=DBF;SourceDB=" + ruta
         condbf.Open()
         Try
@@ -187,7 +187,7 @@ Public Class FacturacionTop
         Cursor.Current = Cursors.WaitCursor
         ' These sums are local, so every click starts them at 0.
         Dim sumaDescto, sumaIva, sumaNeto, sumaTotal As Double
-        ruta = Application.StartupPath.ToString
+        ruta = Application.StartupPath
         condbf.ConnectionString = "DefaultDir=" + ruta + ";Driver={Microsoft dBASE Driver (*.dbf)};SourceType=DBF;SourceDB=" + ruta
         condbf.Open()
         Try
@@ -253,7 +253,6 @@ Public Class FacturacionTop
         ' Excel starts before the save dialog, so the cleanup below also runs on cancel.
         Dim libros_trabajo As Microsoft.Office.Interop.Excel.Workbook = Excel.Workbooks.Add(missing)
         Dim hoja_trabajo As Microsoft.Office.Interop.Excel.Worksheet = libros_trabajo.Sheets.Item(1)
-        Dim a As New Random
 
         SaveFileDialog1.DefaultExt = "xls"
         SaveFileDialog1.Filter = "Archivos de Microsoft Excel (*.xls)|*.xls"
@@ -287,7 +286,7 @@ Public Class FacturacionTop
                 Cursor.Current = Cursors.WaitCursor
                 ' Header texts go in row 1 and the data starts at row 2, including the totals row.
                 For c As Integer = 0 To DataGridView1.ColumnCount - 1
-                    hoja_trabajo.Cells(1, c + 1) = DataGridView1.Columns.Item(c).HeaderText.ToString
+                    hoja_trabajo.Cells(1, c + 1) = DataGridView1.Columns.Item(c).HeaderText
                     hoja_trabajo.Cells(1, c + 1).Font.Bold = True
                 Next
 
@@ -305,7 +304,7 @@ Public Class FacturacionTop
                     Next
                 Next
 
-                hoja_trabajo.SaveAs(SaveFileDialog1.FileName.ToString(), Microsoft.Office.Interop.Excel.XlFileFormat.xlExcel8)
+                hoja_trabajo.SaveAs(SaveFileDialog1.FileName, Microsoft.Office.Interop.Excel.XlFileFormat.xlExcel8)
 
                 MessageBox.Show("Archivo Guardado", "Aviso", MessageBoxButtons.OK, MessageBoxIcon.Information)
             Else
@@ -416,10 +415,10 @@ Public Class FacturacionTop
         e.Graphics.DrawString(": " & ConsumoGeneral.Label2.Text, Fuente, Brushes.Black, 40 + 110, 40 + 40)
 
         e.Graphics.DrawString("Rut", Fuente, Brushes.Black, 40, 40 + 60)
-        e.Graphics.DrawString(": " & ConsumoGeneral.Label5.Text.ToString, Fuente, Brushes.Black, 40 + 110, 40 + 60)
+        e.Graphics.DrawString(": " & ConsumoGeneral.Label5.Text, Fuente, Brushes.Black, 40 + 110, 40 + 60)
 
         e.Graphics.DrawString("Código Cliente", Fuente, Brushes.Black, 40 + 260, 40 + 60)
-        e.Graphics.DrawString(": " & inicial.ComboBox2.Text.ToString, Fuente, Brushes.Black, 40 + 370, 40 + 60)
+        e.Graphics.DrawString(": " & inicial.ComboBox2.Text, Fuente, Brushes.Black, 40 + 370, 40 + 60)
 
         e.Graphics.DrawString("Factura N°", Fuente, Brushes.Black, 40, 40 + 80)
         e.Graphics.DrawString(": " & ConsumoGeneral.Label8.Text, Fuente, Brushes.Black, 40 + 110, 40 + 80)

@@ -29,7 +29,7 @@ Public Class Form6
     Private Sub Form6_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Load
 
         Try
-            ruta = Application.StartupPath.ToString
+            ruta = Application.StartupPath
             ' The dBASE ODBC driver treats the folder of the executable as the database, with each
             ' .dbf file there as a table.
             condbf.ConnectionString = "DefaultDir=" & ruta & ";Driver={Microsoft dBASE Driver (*.dbf)};SourceType=DBF;SourceDB=" & ruta
@@ -57,7 +57,7 @@ Public Class Form6
 
     Private Sub ComboBox2_SelectedIndexChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ComboBox2.SelectedIndexChanged
         Try
-            ruta = Application.StartupPath.ToString
+            ruta = Application.StartupPath
             condbf.ConnectionString = "DefaultDir=" & ruta & ";Driver={Microsoft dBASE Driver (*.dbf)};SourceType=DBF;SourceDB=" & ruta
             condbf.Open()
             ComboBox1.Items.Clear()
@@ -86,7 +86,7 @@ Public Class Form6
     Private Sub ComboBox1_SelectedIndexChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ComboBox1.SelectedIndexChanged
         Cursor.Current = Cursors.WaitCursor
         DataGridView1.Columns.Clear()
-        ruta = Application.StartupPath.ToString
+        ruta = Application.StartupPath
         condbf.ConnectionString = "DefaultDir=" & ruta & ";Driver={Microsoft dBASE Driver (*.dbf)};SourceType=DBF;SourceDB=" & ruta
         ' The connection is opened outside the Try, so a failure here is not caught by this
         ' handler.
@@ -434,7 +434,7 @@ Public Class Form6
         e.Graphics.DrawString("Rut", font, Brushes.Black, 40, 100)
         e.Graphics.DrawString(": " & rut_empresa.ToString, font, Brushes.Black, 150, 100)
         e.Graphics.DrawString("Código Cliente", font, Brushes.Black, 300, 100)
-        e.Graphics.DrawString(": " & inicial.ComboBox2.Text.ToString, font, Brushes.Black, 410, 100)
+        e.Graphics.DrawString(": " & inicial.ComboBox2.Text, font, Brushes.Black, 410, 100)
         e.Graphics.DrawString("Factura N°", font, Brushes.Black, 40, 120)
         e.Graphics.DrawString(": " & Label_factura.Text, font, Brushes.Black, 150, 120)
         e.Graphics.DrawString("Fecha Emisión", font, Brushes.Black, 300, 120)
@@ -462,7 +462,6 @@ Public Class Form6
             ' eight-column Todos grid has no LINEA, so its columns take the cases one later and its
             ' column 0, the chosen field, heads the groups.
             While (intColumnIndex < DataGridView1.ColumnCount)
-                Dim colwidth As Integer
 
                 Select Case intColumnIndex + 9 - DataGridView1.ColumnCount
                     Case 1
@@ -677,8 +676,6 @@ Public Class Form6
             misDatos = System.Reflection.Missing.Value
             xlLibro = xlApp.Workbooks.Add(misDatos)
             xlHoja = xlLibro.Sheets(1)
-            Dim rnd As New Random
-            Dim pinos As Integer = rnd.Next(1000000, 10000000)
             SaveFileDialog1.DefaultExt = "xls"
             SaveFileDialog1.Filter = "Archivos de Microsoft Excel (*.xls)|*.xls"
             ' Day and month are zero-padded so the name reads dd-MM-yyyy: day 5 and month 3 give
@@ -703,7 +700,7 @@ Public Class Form6
                     For indice_col As Integer = 0 To DataGridView1.ColumnCount - 1
                         ' Excel cells are 1-based. Row 1 holds the headers, and grid row n goes to
                         ' sheet row n + 2.
-                        xlHoja.Cells(1, indice_col + 1) = DataGridView1.Columns(indice_col).HeaderText.ToString
+                        xlHoja.Cells(1, indice_col + 1) = DataGridView1.Columns(indice_col).HeaderText
                         xlHoja.Cells(1, indice_col + 1).Font.Bold = True
                     Next
                     If ComboBox1.Text = "Todos" Then
@@ -742,7 +739,7 @@ Public Class Form6
                         Next
                     End If
 
-                    xlHoja.SaveAs(SaveFileDialog1.FileName.ToString, Microsoft.Office.Interop.Excel.XlFileFormat.xlExcel8)
+                    xlHoja.SaveAs(SaveFileDialog1.FileName, Microsoft.Office.Interop.Excel.XlFileFormat.xlExcel8)
                     MessageBox.Show("Archivo Guardado", "Aviso", MessageBoxButtons.OK, MessageBoxIcon.Information)
                 Else
                     MessageBox.Show("Debe Elegir Archivo", "Error", MessageBoxButtons.OK, MessageBoxIcon.Exclamation)

@@ -12,7 +12,7 @@ Public Class Form7
     Dim ii As New modulo.item
 
     Private Sub Form7_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
-        ruta = Application.StartupPath.ToString
+        ruta = Application.StartupPath
         ' The dBASE driver reads each table as a .dbf file in the application's startup folder.
         condbf.ConnectionString = "DefaultDir=" + ruta + ";Driver={Microsoft dBASE Driver (*.dbf)};SourceType=DBF;SourceDB=" + ruta
         condbf.Open()
@@ -161,7 +161,6 @@ Public Class Form7
         hoja = libro.Sheets(1)
 
         Dim columna, fila As Integer
-        Dim aleatorio As New Random
 
         SaveFileDialog1.DefaultExt = "xls"
         SaveFileDialog1.Filter = "Archivos de Microsoft Excel (*.xls)|*.xls"
@@ -208,7 +207,7 @@ Public Class Form7
                     Next
                 Next
 
-                hoja.SaveAs(SaveFileDialog1.FileName.ToString, Excel.XlFileFormat.xlExcel8)
+                hoja.SaveAs(SaveFileDialog1.FileName, Excel.XlFileFormat.xlExcel8)
                 MessageBox.Show("Archivo Guardado", "Aviso", Windows.Forms.MessageBoxButtons.OK, Windows.Forms.MessageBoxIcon.Information)
             Else
                 MessageBox.Show("Debe Elegir Archivo", "Error", MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
@@ -272,9 +271,9 @@ Public Class Form7
         e.Graphics.DrawString("Cliente", fuente, Brushes.Black, 40, 80)
         e.Graphics.DrawString(": " & ConsumoGeneral.Label2.Text, fuente, Brushes.Black, 150, 80)
         e.Graphics.DrawString("Rut", fuente, Brushes.Black, 40, 100)
-        e.Graphics.DrawString(": " & ConsumoGeneral.Label5.Text.ToString, fuente, Brushes.Black, 150, 100)
+        e.Graphics.DrawString(": " & ConsumoGeneral.Label5.Text, fuente, Brushes.Black, 150, 100)
         e.Graphics.DrawString("Código Cliente", fuente, Brushes.Black, 300, 100)
-        e.Graphics.DrawString(": " & inicial.ComboBox2.Text.ToString, fuente, Brushes.Black, 410, 100)
+        e.Graphics.DrawString(": " & inicial.ComboBox2.Text, fuente, Brushes.Black, 410, 100)
 
         e.Graphics.DrawString("Factura N°", fuente, Brushes.Black, 40, 120)
         e.Graphics.DrawString(": " & ConsumoGeneral.Label8.Text, fuente, Brushes.Black, 150, 120)

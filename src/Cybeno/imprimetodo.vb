@@ -16,7 +16,7 @@ Public Class imprimetodo
     Dim ii As New item
 
     Private Sub Button1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button1.Click
-        ruta = Application.StartupPath.ToString
+        ruta = Application.StartupPath
         ' The dBASE tables are .dbf files in the program's folder. The month table named by
         ' ii.Value and centroco must both be there.
         condbf.ConnectionString = "DefaultDir=" & ruta & ";Driver={Microsoft dBASE Driver (*.dbf)};SourceType=DBF;SourceDB=" & ruta
@@ -97,7 +97,7 @@ Public Class imprimetodo
         e.Graphics.DrawString("Cliente", tituloFont, Brushes.Black, 40, 80)
         e.Graphics.DrawString(": " + inicial.Label2.Text, tituloFont, Brushes.Black, 150, 80)
         e.Graphics.DrawString("Código Cliente", tituloFont, Brushes.Black, 40, 100)
-        e.Graphics.DrawString(": " + inicial.ComboBox2.Text.ToString, tituloFont, Brushes.Black, 150, 100)
+        e.Graphics.DrawString(": " + inicial.ComboBox2.Text, tituloFont, Brushes.Black, 150, 100)
         e.Graphics.DrawString("Usuario", tituloFont, Brushes.Black, 40, 120)
         e.Graphics.DrawString(": " + rs.Fields.Item("usuario").Value.ToString, tituloFont, Brushes.Black, 150, 120)
         e.Graphics.DrawString("Celular", tituloFont, Brushes.Black, 40, 140)
@@ -247,7 +247,7 @@ Public Class imprimetodo
     End Sub
 
     Private Sub Button3_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button3.Click
-        ruta = Application.StartupPath.ToString
+        ruta = Application.StartupPath
         condbf.ConnectionString = "DefaultDir=" & ruta & ";Driver={Microsoft dBASE Driver (*.dbf)};SourceType=DBF;SourceDB=" & ruta
         condbf.Open()
         Try

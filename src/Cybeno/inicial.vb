@@ -41,7 +41,7 @@ Public Class inicial
             Label5.Text = ""
             barralabel3.Text = "Cargando Datos..."
             'Crear tabla temporal para carga de datos
-            ruta = Application.StartupPath.ToString
+            ruta = Application.StartupPath
             If Not System.IO.File.Exists(Application.StartupPath & "\base.dbf") Then
 
                 Try
@@ -64,7 +64,7 @@ Public Class inicial
             'Cargar Información de archivo a Tabla temporal 
 
             Dim origen, destino, accion As String
-            destino = """" & OpenFileDialog1.FileName.ToString & """"
+            destino = """" & OpenFileDialog1.FileName & """"
             origen = """" & ruta & "\BASE.DBF" & """"
             accion = "carga.exe" & " " & origen & " " & destino
             Shell(accion, AppWinStyle.Hide, True)
@@ -78,7 +78,7 @@ Public Class inicial
             lector = comdbf.Execute
             Label2.Text = lector.Fields("nombre").Value.ToString
             Label5.Text = lector.Fields("rut").Value.ToString
-            su = CStr(lector.Fields("folio").Value.ToString & ".dbf")
+            su = lector.Fields("folio").Value.ToString & ".dbf"
             fol = lector.Fields("folio").Value
             codigo = lector.Fields("codigo").Value.ToString
             ciclo = lector.Fields("ciclo").Value.ToString
@@ -248,7 +248,7 @@ Public Class inicial
     Private Sub inicial_FormClosed(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosedEventArgs) Handles Me.FormClosed
 
         If Not System.IO.File.Exists(Application.StartupPath & "\centroco.dbf") Then
-            ruta = Application.StartupPath.ToString
+            ruta = Application.StartupPath
             condbf.ConnectionString = "DefaultDir=" & ruta & ";Driver={Microsoft dBASE Driver (*.dbf)};SourceType=DBF;SourceDB=" & ruta
             condbf.Open()
 
@@ -258,7 +258,7 @@ Public Class inicial
             condbf.Close()
         End If
         If Not System.IO.File.Exists(Application.StartupPath & "\traducci.dbf") Then
-            ruta = Application.StartupPath.ToString
+            ruta = Application.StartupPath
             condbf.ConnectionString = "DefaultDir=" & ruta & ";Driver={Microsoft dBASE Driver (*.dbf)};SourceType=DBF;SourceDB=" & ruta
             condbf.Open()
 
@@ -298,7 +298,7 @@ Public Class inicial
         Labelstatus.Text = Date.Today
         Dim lectorv As ADODB.Recordset
         Dim fecha As String
-        ruta = Application.StartupPath.ToString
+        ruta = Application.StartupPath
 
         Try
 
@@ -417,7 +417,7 @@ Public Class inicial
         Dim ccn As New ADODB.Connection
         Dim com As New ADODB.Command
         Dim lector As ADODB.Recordset
-        ruta = Application.StartupPath.ToString
+        ruta = Application.StartupPath
         ccn.ConnectionString = "Driver={Microsoft Text Driver (*.txt; *.csv)};Dbq=" & ruta & ";Extensions=asc,csv,tab,txt"
         ccn.Open()
 
@@ -499,11 +499,11 @@ Public Class inicial
     End Sub
 
     Private Sub Button2_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button2.Click
-        If Not System.IO.File.Exists(Application.StartupPath.ToString & "\cargas.dbf") Then
+        If Not System.IO.File.Exists(Application.StartupPath & "\cargas.dbf") Then
             MessageBox.Show("Debe Procesar Archivo", "Error", MessageBoxButtons.OK, MessageBoxIcon.Error)
             Exit Sub
         End If
-        If Not System.IO.File.Exists(Application.StartupPath.ToString & "\centroco.dbf") Then
+        If Not System.IO.File.Exists(Application.StartupPath & "\centroco.dbf") Then
             MessageBox.Show("Debe Utilizar Mantenedor" & vbNewLine & "Agregue Usuario y Centro de Costo asociado a Celular", "Error", MessageBoxButtons.OK, MessageBoxIcon.Error)
             Exit Sub
         End If
@@ -524,7 +524,7 @@ Public Class inicial
 
     Private Sub SalirToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles SalirToolStripMenuItem.Click
         If Not System.IO.File.Exists(Application.StartupPath & "\centroco.dbf") Then
-            ruta = Application.StartupPath.ToString
+            ruta = Application.StartupPath
             condbf.ConnectionString = "DefaultDir=" & ruta & ";Driver={Microsoft dBASE Driver (*.dbf)};SourceType=DBF;SourceDB=" & ruta
             condbf.Open()
 
@@ -534,7 +534,7 @@ Public Class inicial
             condbf.Close()
         End If
         If Not System.IO.File.Exists(Application.StartupPath & "\traducci.dbf") Then
-            ruta = Application.StartupPath.ToString
+            ruta = Application.StartupPath
             condbf.ConnectionString = "DefaultDir=" & ruta & ";Driver={Microsoft dBASE Driver (*.dbf)};SourceType=DBF;SourceDB=" & ruta
             condbf.Open()
 
@@ -571,11 +571,11 @@ Public Class inicial
     End Sub
 
     Private Sub Button3_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button3.Click
-        If Not System.IO.File.Exists(Application.StartupPath.ToString & "\cargas.dbf") Then
+        If Not System.IO.File.Exists(Application.StartupPath & "\cargas.dbf") Then
             MessageBox.Show("Debe Procesar Archivo", "Error", MessageBoxButtons.OK, MessageBoxIcon.Error)
             Exit Sub
         End If
-        If Not System.IO.File.Exists(Application.StartupPath.ToString & "\centroco.dbf") Then
+        If Not System.IO.File.Exists(Application.StartupPath & "\centroco.dbf") Then
             MessageBox.Show("Debe Utilizar Mantenedor" & vbNewLine & "Agregue Usuario y Centro de Costo asociado a Celular", "Error", MessageBoxButtons.OK, MessageBoxIcon.Error)
             Exit Sub
         End If
@@ -597,11 +597,11 @@ Public Class inicial
     End Sub
 
     Private Sub Button4_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button4.Click
-        If Not System.IO.File.Exists(Application.StartupPath.ToString & "\cargas.dbf") Then
+        If Not System.IO.File.Exists(Application.StartupPath & "\cargas.dbf") Then
             MessageBox.Show("Debe Procesar Archivo", "Error", MessageBoxButtons.OK, MessageBoxIcon.Error)
             Exit Sub
         End If
-        If Not System.IO.File.Exists(Application.StartupPath.ToString & "\centroco.dbf") Then
+        If Not System.IO.File.Exists(Application.StartupPath & "\centroco.dbf") Then
             MessageBox.Show("Debe Utilizar Mantenedor" & vbNewLine & "Agregue Usuario y Centro de Costo asociado a Celular", "Error", MessageBoxButtons.OK, MessageBoxIcon.Error)
             Exit Sub
         End If
@@ -619,11 +619,11 @@ Public Class inicial
     End Sub
 
     Private Sub Button5_Click_1(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button5.Click
-        If Not System.IO.File.Exists(Application.StartupPath.ToString & "\cargas.dbf") Then
+        If Not System.IO.File.Exists(Application.StartupPath & "\cargas.dbf") Then
             MessageBox.Show("Debe Procesar Archivo", "Error", MessageBoxButtons.OK, MessageBoxIcon.Error)
             Exit Sub
         End If
-        If Not System.IO.File.Exists(Application.StartupPath.ToString & "\centroco.dbf") Then
+        If Not System.IO.File.Exists(Application.StartupPath & "\centroco.dbf") Then
             MessageBox.Show("Debe Utilizar Mantenedor" & vbNewLine & "Agregue Usuario y Centro de Costo asociado a Celular", "Error", MessageBoxButtons.OK, MessageBoxIcon.Error)
             Exit Sub
         End If

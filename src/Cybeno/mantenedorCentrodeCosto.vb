@@ -61,7 +61,7 @@ Public Class mantenedorCentrodeCosto
 
         ' File.Exists ignores case on Windows, so this matches the centroco table created below.
         If Not File.Exists(Application.StartupPath & "\centroco.dbf") Then
-            ruta = Application.StartupPath.ToString
+            ruta = Application.StartupPath
             condbf.ConnectionString = "DefaultDir=" & ruta & ";Driver={Microsoft dBASE Driver (*.dbf)};SourceType=DBF;SourceDB=" & ruta
             condbf.Open()
 
@@ -194,7 +194,7 @@ Public Class mantenedorCentrodeCosto
     Private Sub Button3_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button3.Click
         Cursor.Current = Cursors.WaitCursor
 
-        ruta = Application.StartupPath.ToString
+        ruta = Application.StartupPath
         condbf.ConnectionString = "DefaultDir=" & ruta & ";Driver={Microsoft dBASE Driver (*.dbf)};SourceType=DBF;SourceDB=" & ruta
 
         If Not File.Exists(Application.StartupPath & "\centroco.dbf") Then
@@ -210,7 +210,7 @@ Public Class mantenedorCentrodeCosto
         ' AllowUserToAddRows is False, so every counted row is a stored record with a numero. No
         ' blank new-row line is sent to the update.
         For j = 0 To grid.Rows.Count - 1
-            ruta = Application.StartupPath.ToString
+            ruta = Application.StartupPath
             ' Column 1 of grid is the CENTRO DE COSTO column only because the select fills numero,
             ' nombre, usuario in that order. Reordering that select makes this update write the
             ' wrong field.
@@ -300,7 +300,7 @@ Public Class mantenedorCentrodeCosto
 
     Private Sub Button4_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button4.Click
         Cursor.Current = Cursors.WaitCursor
-        ruta = Application.StartupPath.ToString
+        ruta = Application.StartupPath
         condbf.ConnectionString = "DefaultDir=" & ruta & ";Driver={Microsoft dBASE Driver (*.dbf)};SourceType=DBF;SourceDB=" & ruta
 
         If Not File.Exists(Application.StartupPath & "\centroco.dbf") Then
@@ -315,7 +315,7 @@ Public Class mantenedorCentrodeCosto
         End If
         condbf.Open()
         For j = 0 To grid2.Rows.Count - 1
-            ruta = Application.StartupPath.ToString
+            ruta = Application.StartupPath
             ' In grid2 the select order is numero, usuario, nombre, so column 1 here is USUARIO.
             ' This index and the select at the top of the form must change together.
             comdbf.CommandText = "update centroco set usuario = ('" & Convert.ToString(grid2.Item(1, j).Value).Replace("'", "''") & "') where numero = " & grid2.Item(0, j).Value
@@ -394,7 +394,7 @@ Public Class mantenedorCentrodeCosto
 
     Private Sub Button7_Click(ByVal sender As Object, ByVal e As System.EventArgs)
 
-        ruta = Application.StartupPath.ToString
+        ruta = Application.StartupPath
         condbf.ConnectionString = "DefaultDir=" & ruta & ";Driver={Microsoft dBASE Driver (*.dbf)};SourceType=DBF;SourceDB=" & ruta
         condbf.Open()
 
@@ -427,11 +427,9 @@ Public Class mantenedorCentrodeCosto
             da = New OleDbDataAdapter
             'definiendo variables de columnas
 
-            Dim folio As String
+            Dim celular As String
             Dim columna2 As String
             Dim columna3 As String
-            Dim val2 As Object
-            Dim val3 As Object
             Dim archivo As String
             Dim cargahc As String
 
@@ -455,8 +453,8 @@ Public Class mantenedorCentrodeCosto
             ''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''
             Try
             If validarExcel(hoja) Then
-                Label3.Text = "Archivo Cargado:" & OpenFileDialog1.FileName.ToString
-                ruta = Application.StartupPath.ToString
+                Label3.Text = "Archivo Cargado:" & OpenFileDialog1.FileName
+                ruta = Application.StartupPath
                 condbf.ConnectionString = "DefaultDir=" & ruta & ";Driver={Microsoft dBASE Driver (*.dbf)};SourceType=DBF;SourceDB=" & ruta
                 condbf.Open()
                 ' The table is dropped only after the sheet passed validation, so a rejected sheet
@@ -475,23 +473,20 @@ Public Class mantenedorCentrodeCosto
                 filas = 1
                 Do While CStr(hoja.Cells(filas, 1).value) <> ""
 
-                    folio = hoja.Cells(filas, 1).value
+                    celular = hoja.Cells(filas, 1).value
                     columna2 = hoja.Cells(filas, 2).value
                     columna3 = hoja.Cells(filas, 3).value
-                    val2 = columna2
-                    val3 = columna3
                     ' An empty Excel cell comes back as Nothing, and the string would then be
-                    ' Nothing. Resetting it to "" lets the ToString and Replace calls in the
-                    ' insert run.
-                    If val2 Is Nothing Then
+                    ' Nothing. Resetting it to "" lets the Replace calls in the insert run.
+                    If columna2 Is Nothing Then
                         columna2 = ""
                     End If
-                    If val3 Is Nothing Then
+                    If columna3 Is Nothing Then
                         columna3 = ""
                     End If
                     ' numero goes in unquoted as a number. Quotes in the name and user fields are
                     ' doubled so they stay inside the SQL string literals.
-                    comdbf.CommandText = "insert into centroco(numero,nombre,usuario) values(" & (CDbl(folio.ToString)) & ",'" & columna2.ToString.Replace("'", "''") & "','" & columna3.ToString.Replace("'", "''") & "')"
+                    comdbf.CommandText = "insert into centroco(numero,nombre,usuario) values(" & CDbl(celular) & ",'" & columna2.Replace("'", "''") & "','" & columna3.Replace("'", "''") & "')"
                     comdbf.ActiveConnection = condbf
                     comdbf.Execute()
 
@@ -638,7 +633,7 @@ Public Class mantenedorCentrodeCosto
             Cursor.Current = Cursors.WaitCursor
             Dim ruta As Object
 
-            ruta = Application.StartupPath.ToString
+            ruta = Application.StartupPath
             If File.Exists(ruta & "\base.dbf") Then
                 System.IO.File.Delete(ruta & "\base.dbf")
                 If Not File.Exists(Application.StartupPath & "\base.dbf") Then
@@ -755,7 +750,7 @@ Public Class mantenedorCentrodeCosto
             Cursor.Current = Cursors.WaitCursor
             ' ELIMINAR ULTINO CICLO
 
-            ruta = Application.StartupPath.ToString
+            ruta = Application.StartupPath
             condbf.ConnectionString = "DefaultDir=" & ruta & ";Driver={Microsoft dBASE Driver (*.dbf)};SourceType=DBF;SourceDB=" & ruta
 
             condbf.Open()
@@ -839,7 +834,7 @@ Public Class mantenedorCentrodeCosto
             Cursor.Current = Cursors.WaitCursor
             Dim ruta As Object
 
-            ruta = Application.StartupPath.ToString
+            ruta = Application.StartupPath
 
             If File.Exists(ruta & "\historia.dbf") Then
                 System.IO.File.Delete(ruta & "\historia.dbf")

@@ -26,7 +26,7 @@ Public Module modulo
     ''' returns its rows as a DataTable for a grid.
     ''' </summary>
     Public Function Consultar(ByVal sql As String, ByVal ParamArray valores() As Object) As DataTable
-        Dim ruta As String = Application.StartupPath.ToString
+        Dim ruta As String = Application.StartupPath
         Dim condbf As New ADODB.Connection
         Dim comdbf As New ADODB.Command
         condbf.ConnectionString = "DefaultDir=" & ruta & ";Driver={Microsoft dBASE Driver (*.dbf)};SourceType=DBF;SourceDB=" & ruta
