@@ -23,7 +23,7 @@ namespace ConsoleApplication1
             string origen;
             string usuario;
             // Only the time of day is kept. It is used in the final message.
-            string hora_inicio = DateAndTime.Now.TimeOfDay.ToString();
+            string hora_inicio = DateTime.Now.TimeOfDay.ToString();
             int subtotal = 0;
             string Direccion;
             Direccion = My.MyProject.Application.Info.DirectoryPath;
@@ -230,7 +230,7 @@ namespace ConsoleApplication1
                         }
                     }
                 }
-                string hora_termino = DateAndTime.Now.TimeOfDay.ToString();
+                string hora_termino = DateTime.Now.TimeOfDay.ToString();
                 Interaction.MsgBox("Envio Finalizado, se envio durante las " + hora_inicio + " y las " + hora_termino + (noEnviados == "" ? "" : "\nNo se enviaron:" + noEnviados), MsgBoxStyle.OkOnly, null);
             }
         }
