@@ -1,6 +1,6 @@
 ''' <summary>
 ''' Consumption of the folio chosen in inicial, summed by group, with the client, RUT and invoice
-''' number that FacturacionTop and Form7 print; it opens those two reports.
+''' number that FacturacionTop and AperturaPorConceptos print; it opens those two reports.
 ''' </summary>
 Public Class ConsumoGeneral
 
@@ -12,7 +12,7 @@ Public Class ConsumoGeneral
             Label5.Text = cliente.Rows(0)("rut").ToString
             Label8.Text = cliente.Rows(0)("folio").ToString
         End If
-        ' The same IVA rule as Form7: the two exempt groups carry no 19% IVA.
+        ' The same IVA rule as AperturaPorConceptos: the two exempt groups carry no 19% IVA.
         DataGridView1.DataSource = Consultar("select GRUPO, sum(valor) as [NETO ($)], sum(descue) as [DESCTO ($)], sum(iif(grupo='09.- Otros Servicios',0,iif(grupo='04.- Servicios Adicionales Exento',0,((valor+descue)*0.19)))) as [IVA ($)], sum(iif(grupo='09.- Otros Servicios',(valor+descue),iif(grupo='04.- Servicios Adicionales Exento',(valor+descue),((valor+descue)*1.19)))) as [TOTAL ($)] from " & ii.Value & " group by grupo")
         For c As Integer = 1 To DataGridView1.ColumnCount - 1
             DataGridView1.Columns(c).DefaultCellStyle.Format = "N0"
@@ -28,6 +28,6 @@ Public Class ConsumoGeneral
 
     Private Sub Button2_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button2.Click
         Cursor.Current = Cursors.WaitCursor
-        Form7.Show()
+        AperturaPorConceptos.Show()
     End Sub
 End Class

@@ -1,6 +1,7 @@
 ''' <summary>
 ''' Resumen General: the chosen folio summed per user, beside the centroco field picked in
-''' CambiaDatos (nombre, the cost centre, or a TRADUCCI campo), with the IVA rule of Form6.
+''' CambiaDatos (nombre, the cost centre, or a TRADUCCI campo), with the IVA rule of
+''' ConsultasEspecificas.
 ''' </summary>
 Public Class ResumenGeneral
     Inherits Listado

@@ -614,7 +614,7 @@ Public Class inicial
             Exit Sub
         End If
         Cursor.Current = Cursors.WaitCursor
-        Form6.Show()
+        ConsultasEspecificas.Show()
 
     End Sub
 

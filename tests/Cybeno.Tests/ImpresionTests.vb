@@ -15,7 +15,7 @@ Public Class ImpresionTests
         ' 96 concepts in 12 groups and the total row: every group header takes a line of the page.
         Clic(Preparar(d, Lineas(1, 12, 96)), "Button2")
         Clic(Forma("ConsumoGeneral"), "Button2")
-        Vista(Forma("Form7"), "VistaPreeeliminarToolStripMenuItem")
+        Vista(Forma("AperturaPorConceptos"), "VistaPreeeliminarToolStripMenuItem")
         Assert.Equal({4}, d.Paginas)
     End Sub
 
@@ -66,14 +66,14 @@ Public Class ImpresionTests
     Public Sub ConsultasEspecificasYComparativo()
         Dim ini As Form = Preparar(d, Lineas(40, 1, 1))
         Clic(ini, "Button4")
-        Dim f6 As Form = Forma("Form6")
-        Elegir(f6, "ComboBox2", "Centro Costo")
-        Elegir(f6, "ComboBox1", "Ventas")
+        Dim especificas As Form = Forma("ConsultasEspecificas")
+        Elegir(especificas, "ComboBox2", "Centro Costo")
+        Elegir(especificas, "ComboBox1", "Ventas")
         ' Each of the 40 lines is a group with its heading and the subtotal of the one before.
-        Vista(f6, "VistaPreliminarToolStripMenuItem")
+        Vista(especificas, "VistaPreliminarToolStripMenuItem")
         ' Todos: one line a centre, group and item, with no LINEA column.
-        Elegir(f6, "ComboBox1", "Todos")
-        Vista(f6, "VistaPreliminarToolStripMenuItem")
+        Elegir(especificas, "ComboBox1", "Todos")
+        Vista(especificas, "VistaPreliminarToolStripMenuItem")
         Clic(ini, "Button5")
         Dim comp As Form = Forma("Comparativo")
         Vista(comp, "VistaPreliminarToolStripMenuItem")

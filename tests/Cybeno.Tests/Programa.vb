@@ -122,7 +122,8 @@ Module Datos
     Public Function Preparar(ByVal d As Dialogos, ByVal ParamArray lineas() As String) As Form
         Forma("inicial").Show()
         Clic(Forma("inicial"), "SalirToolStripMenuItem")
-        ' Start deletes an empty TRADUCCI; one field name keeps it, and with it Form6's choices.
+        ' Start deletes an empty TRADUCCI; one field name keeps it, and with it the choices of
+        ' ConsultasEspecificas.
         Cybeno.modulo.Consultar("insert into traducci values (?, ?)", "campo1", "Sucursal")
         Dim ini As Form = Cargar(d, lineas)
         Cargar(d, Linea(124, 130612, 911111111, "01.- Cargo Fijo", "Plan fijo", 12000),

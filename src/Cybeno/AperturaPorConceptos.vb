@@ -2,7 +2,7 @@ Imports ADODB
 Imports System.Data.OleDb
 Imports Microsoft.Office.Interop
 
-Public Class Form7
+Public Class AperturaPorConceptos
     Dim condbf As New ADODB.Connection
     Dim comdbf As New ADODB.Command
     Dim ruta As String
@@ -11,7 +11,7 @@ Public Class Form7
     Dim rs As ADODB.Recordset
     Dim ii As New modulo.item
 
-    Private Sub Form7_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
+    Private Sub AperturaPorConceptos_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
         ruta = Application.StartupPath
         ' The dBASE driver reads each table as a .dbf file in the application's startup folder.
         condbf.ConnectionString = "DefaultDir=" + ruta + ";Driver={Microsoft dBASE Driver (*.dbf)};SourceType=DBF;SourceDB=" + ruta

@@ -1,4 +1,4 @@
-Public Class Form6
+Public Class ConsultasEspecificas
     ''' <summary>
     ''' One connection is shared by all handlers. Each handler opens it and must close it again,
     ''' since ADO raises an error on Open of a connection that is already open.
@@ -26,7 +26,7 @@ Public Class Form6
     Dim ii As New modulo.item
     Dim nombre_empresa, rut_empresa As String
     Dim campo_text As String
-    Private Sub Form6_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Load
+    Private Sub ConsultasEspecificas_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Load
 
         Try
             ruta = Application.StartupPath
