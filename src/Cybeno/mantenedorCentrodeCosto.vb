@@ -804,7 +804,7 @@ Public Class mantenedorCentrodeCosto
                 ''''''''''''''''''''''''
                 ' Se carga nuevamente ComboBox2
 
-                comdbf.CommandText = "select distinct codigo from historia"
+                comdbf.CommandText = "select distinct codigo from CARGAS"
                 comdbf.ActiveConnection = condbf
                 lector = comdbf.Execute
                 inicial.ComboBox2.Items.Clear()

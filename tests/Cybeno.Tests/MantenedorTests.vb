@@ -68,6 +68,22 @@ Public Class MantenedorTests
     End Sub
 
     <Fact>
+    Public Sub BorrarUltimoArchivoTrasEliminarHistoriaLlenaLosClientesDesdeCargas()
+        Dim ini As Form = Cargar(d, Linea(123, 130512, 911111111, "01.- Cargo Fijo", "Plan fijo", 10000))
+        Cargar(d, Linea(124, 130612, 911111111, "01.- Cargo Fijo", "Plan fijo", 20000))
+        Dim m As Form = Mantenedor(ini, 3)
+        d.Respuestas.Enqueue(DialogResult.OK)
+        Clic(m, "Button10")
+        d.Respuestas.Enqueue(DialogResult.OK)
+        Clic(m, "Button11")
+        Assert.Equal("Datos Eliminados", d.Textos.Last())
+        Assert.True(m.Visible)
+        Assert.False(File.Exists(Path.Combine(Carpeta, "124.dbf")))
+        Assert.Equal({130512.0}, Consultar("select ciclo from cargas").Rows.Cast(Of DataRow).Select(Function(r) r(0)))
+        Assert.Equal({"4455"}, CType(Parte(ini, "ComboBox2"), ComboBox).Items.Cast(Of Object).Select(Function(x) x.ToString))
+    End Sub
+
+    <Fact>
     Public Sub CargaTrasEliminarTodoLlegaAHistoria()
         Dim ini As Form = Cargar(d, Linea(123, 130512, 911111111, "01.- Cargo Fijo", "Plan fijo", 10000))
         Dim m As Form = Mantenedor(ini, 3)
