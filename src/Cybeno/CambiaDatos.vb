@@ -30,7 +30,7 @@ Public Class CambiaDatos
         ruta = Application.StartupPath
         With condbf
             ' Both the default folder and the dBASE source are the startup folder, so TRADUCCI
-            ' must sit beside the executable.
+            ' is read from beside the executable.
             .ConnectionString = "DefaultDir=" + ruta + ";Driver={Microsoft dBASE Driver (*.dbf)};SourceType=DBF;SourceDB=" + ruta
             .Open()
         End With
@@ -38,15 +38,18 @@ Public Class CambiaDatos
             .CommandText = "select campo, nombre from TRADUCCI where nombre is not null"
             .ActiveConnection = condbf
         End With
-        rs = comdbf.Execute
-        ' Added before the table rows, so this fixed choice always comes first, even when TRADUCCI
-        ' returns nothing.
+        ' Added before the query, so this fixed choice always comes first, even when TRADUCCI
+        ' is missing or returns nothing.
         ComboBox2.Items.Add(New item("nombre", "Centro Costo"))
-        Do While Not rs.EOF
-            ComboBox2.Items.Add(New item(rs.Fields("campo").Value.ToString, rs.Fields("nombre").Value.ToString))
-            rs.MoveNext()
+        Try
+            rs = comdbf.Execute
+            Do While Not rs.EOF
+                ComboBox2.Items.Add(New item(rs.Fields("campo").Value.ToString, rs.Fields("nombre").Value.ToString))
+                rs.MoveNext()
 
-        Loop
+            Loop
+        Catch ex As Exception
+        End Try
         condbf.Close()
         Me.Cursor = Windows.Forms.Cursors.Default
     End Sub

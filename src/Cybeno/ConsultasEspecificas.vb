@@ -36,11 +36,11 @@ Public Class ConsultasEspecificas
             condbf.Open()
             comdbf.CommandText = "select campo, nombre from TRADUCCI where nombre is not null"
             comdbf.ActiveConnection = condbf
-            rs = comdbf.Execute
             ' "nombre" is the centroco column behind the Centro Costo entry, listed before the
-            ' TRADUCCI rows. It is added after the query runs, so if opening or querying fails the
-            ' list stays empty and the Catch shows no message.
+            ' TRADUCCI rows. It is added before the query runs, so if TRADUCCI is missing it stays
+            ' the only choice, and the Catch shows no message.
             ComboBox2.Items.Add(New modulo.item("nombre", "Centro Costo"))
+            rs = comdbf.Execute
             While Not rs.EOF
                 ComboBox2.Items.Add(New modulo.item(rs.Fields("campo").Value.ToString, rs.Fields("nombre").Value.ToString))
                 rs.MoveNext()

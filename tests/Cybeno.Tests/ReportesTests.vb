@@ -60,6 +60,25 @@ Public Class ReportesTests
     End Sub
 
     <Fact>
+    Public Sub SinTraducciResumenGeneralYConsultasEspecificasOfrecenCentroCosto()
+        Dim ini As Form = Preparar(d)
+        File.Delete(Path.Combine(Carpeta, "traducci.dbf"))
+        Clic(ini, "Button3")
+        Clic(Forma("ConsultaporUsuario"), "ResumenGeneralToolStripMenuItem")
+        Dim cd As Form = Forma("CambiaDatos")
+        Assert.Equal({"Centro Costo"}, CType(Parte(cd, "ComboBox2"), ComboBox).Items.Cast(Of Object).Select(Function(x) x.ToString))
+        Elegir(cd, "ComboBox2", "Centro Costo")
+        Clic(cd, "Button1")
+        Assert.Equal({"Ana|Ventas|15,360|-1,000|1,778|16,138", "Luis|Finanzas|8,000|0|1,520|9,520"}, Celdas(Forma("ResumenGeneral")))
+        Clic(ini, "Button4")
+        Dim especificas As Form = Forma("ConsultasEspecificas")
+        Assert.Equal({"Centro Costo"}, CType(Parte(especificas, "ComboBox2"), ComboBox).Items.Cast(Of Object).Select(Function(x) x.ToString))
+        Elegir(especificas, "ComboBox2", "Centro Costo")
+        Elegir(especificas, "ComboBox1", "Ventas")
+        Assert.Equal("|TOTAL||||15,360|-1,000|1,778|16,138", Celdas(especificas).Last())
+    End Sub
+
+    <Fact>
     Public Sub ConsultaPorUsuarioConCentrocoIlegibleAbreTrasDosAvisos()
         Dim ini As Form = Cargar(d, Linea(123, 130512, 911111111, "01.- Cargo Fijo", "Plan fijo", 10000))
         ' A centroco.dbf still being written: nothing in it yet.
